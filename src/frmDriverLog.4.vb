@@ -371,8 +371,6 @@ Partial Public Class frmDriverLog
 
     End Sub
 
-    Public Property StartDate As Date
-    Public Property EndDate As Date
 
 
 End Class

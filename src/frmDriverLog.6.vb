@@ -92,7 +92,7 @@ Partial Public Class frmDriverLog
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Dim link As String = ""
-        Select Case MainOptions.Language()
+        Select Case MainOptions.Language
             Case "Deutsch"
                 link = LinkToDocumentationMainPath + "driverlog_01.php?version="
             Case "English"

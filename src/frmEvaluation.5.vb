@@ -343,12 +343,12 @@ Partial Public Class frmEvaluation
                                 Brush_Column.Color = MainOptions.Color_Line_FuelCost
                                 Brush_Text.Color = Color.Black
                                 Pen_Grid.Color = MainOptions.Color_Line_FuelCost
-                                Diagramm_Fuel.FillEllipse(Brush_Column, BasisX_Diagramm - 0.5, 93 - (TableConsumption.Rows(Consumption_Counter)(5) / TableConsumption.Rows(Consumption_Counter)(2) / MAX_ValueY * 35) - 0.5, 1, 1)
-                                Diagramm_Fuel.DrawEllipse(Pen_Grid, BasisX_Diagramm - 0.5, 93 - (TableConsumption.Rows(Consumption_Counter)(5) / TableConsumption.Rows(Consumption_Counter)(2) / MAX_ValueY * 35) - 0.5, 1, 1)
+                                Diagramm_Fuel.FillEllipse(Brush_Column, BasisX_Diagramm - 0.5F, 93 - (TableConsumption.Rows(Consumption_Counter)(5) / TableConsumption.Rows(Consumption_Counter)(2) / MAX_ValueY * 35) - 0.5F, 1, 1)
+                                Diagramm_Fuel.DrawEllipse(Pen_Grid, BasisX_Diagramm - 0.5F, 93 - (TableConsumption.Rows(Consumption_Counter)(5) / TableConsumption.Rows(Consumption_Counter)(2) / MAX_ValueY * 35) - 0.5F, 1, 1)
                             End If
                         Else
-                            Diagramm_Fuel.FillEllipse(Brush_Column, BasisX_Diagramm - 0.5, 93 - (TableConsumption.Rows(Consumption_Counter)(5) / TableConsumption.Rows(Consumption_Counter)(2) / MAX_ValueY * 35) - 0.5, 1, 1)
-                            Diagramm_Fuel.DrawEllipse(Pen_Grid, BasisX_Diagramm - 0.5, 93 - (TableConsumption.Rows(Consumption_Counter)(5) / TableConsumption.Rows(Consumption_Counter)(2) / MAX_ValueY * 35) - 0.5, 1, 1)
+                            Diagramm_Fuel.FillEllipse(Brush_Column, BasisX_Diagramm - 0.5F, 93 - (TableConsumption.Rows(Consumption_Counter)(5) / TableConsumption.Rows(Consumption_Counter)(2) / MAX_ValueY * 35) - 0.5F, 1, 1)
+                            Diagramm_Fuel.DrawEllipse(Pen_Grid, BasisX_Diagramm - 0.5F, 93 - (TableConsumption.Rows(Consumption_Counter)(5) / TableConsumption.Rows(Consumption_Counter)(2) / MAX_ValueY * 35) - 0.5F, 1, 1)
                         End If
                     End If
 

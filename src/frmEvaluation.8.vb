@@ -220,7 +220,7 @@ NextGesamtkosten:
                                     If MainOptions.Check_ShowMinMax_Comparison = True Then
                                         CoordY = 45 - (VehCompData(xx).FuelConsMax / SkalaMax * 35)
                                         G.DrawLine(Pen, CoordX + Breite * 0.2F, CoordY, CoordX + Breite * 0.8F, CoordY)
-                                        G.DrawLine(Pen, CoordX + Breite * 0.5, CoordY, CoordX + Breite * 0.5, 45 - (VehCompData(xx).FuelConsMin / SkalaMax * 35))
+                                        G.DrawLine(Pen, CoordX + Breite * 0.5F, CoordY, CoordX + Breite * 0.5F, 45 - (VehCompData(xx).FuelConsMin / SkalaMax * 35))
                                         CoordY = 45 - (VehCompData(xx).FuelConsMin / SkalaMax * 35)
                                         G.DrawLine(Pen, CoordX + Breite * 0.2F, CoordY, CoordX + Breite * 0.8F, CoordY)
                                     End If
@@ -234,12 +234,12 @@ NextGesamtkosten:
                                             BrushFill.Color = MainOptions.Color_Background_Comparison
                                             If VehCompData(xx).VehID = MainOptions.DefVehID Then
                                                 CoordY = 45 - (VehCompData(xx).FuelConsAvg / SkalaMax * 35) - G.MeasureString("X", SchriftartF).Height * 1.1
-                                                G.FillRectangle(BrushFill, CoordX + Breite * 0.5, CoordY, G.MeasureString(Format(VehCompData(xx).FuelConsAvg, "0.00"), SchriftartF).Width, G.MeasureString("X", SchriftartF).Height)
-                                                G.DrawString(Format(VehCompData(xx).FuelConsAvg, "0.00"), SchriftartF, BrushText, CoordX + Breite * 0.5, CoordY)
+                                                G.FillRectangle(BrushFill, CoordX + Breite * 0.5F, CoordY, G.MeasureString(Format(VehCompData(xx).FuelConsAvg, "0.00"), SchriftartF).Width, G.MeasureString("X", SchriftartF).Height)
+                                                G.DrawString(Format(VehCompData(xx).FuelConsAvg, "0.00"), SchriftartF, BrushText, CoordX + Breite * 0.5F, CoordY)
                                             Else
                                                 CoordY = 45 - (VehCompData(xx).FuelConsAvg / SkalaMax * 35) - G.MeasureString("X", Schriftart).Height * 1.1
-                                                G.FillRectangle(BrushFill, CoordX + Breite * 0.5, CoordY, G.MeasureString(Format(VehCompData(xx).FuelConsAvg, "0.00"), Schriftart).Width, G.MeasureString("X", SchriftartF).Height)
-                                                G.DrawString(Format(VehCompData(xx).FuelConsAvg, "0.00"), Schriftart, BrushText, CoordX + Breite * 0.5, CoordY)
+                                                G.FillRectangle(BrushFill, CoordX + Breite * 0.5F, CoordY, G.MeasureString(Format(VehCompData(xx).FuelConsAvg, "0.00"), Schriftart).Width, G.MeasureString("X", SchriftartF).Height)
+                                                G.DrawString(Format(VehCompData(xx).FuelConsAvg, "0.00"), Schriftart, BrushText, CoordX + Breite * 0.5F, CoordY)
                                             End If
                                         End If
                                     End If
@@ -254,7 +254,7 @@ NextGesamtkosten:
                                     If MainOptions.Check_ShowMinMax_Comparison = True Then
                                         CoordY = 44 - (VehCompData(xx).FuelConsMax / SkalaMax * 35)
                                         G.DrawLine(Pen, CoordX + RechteckX * 0.2F, CoordY, CoordX + RechteckX * 0.8F, CoordY)
-                                        G.DrawLine(Pen, CoordX + RechteckX * 0.5, CoordY, CoordX + RechteckX * 0.5, 44 - (VehCompData(xx).FuelConsMin / SkalaMax * 35))
+                                        G.DrawLine(Pen, CoordX + RechteckX * 0.5F, CoordY, CoordX + RechteckX * 0.5F, 44 - (VehCompData(xx).FuelConsMin / SkalaMax * 35))
                                         CoordY = 44 - (VehCompData(xx).FuelConsMin / SkalaMax * 35)
                                         G.DrawLine(Pen, CoordX + RechteckX * 0.2F, CoordY, CoordX + RechteckX * 0.8F, CoordY)
                                     End If
@@ -265,11 +265,11 @@ NextGesamtkosten:
                                             BrushFill.Color = MainOptions.Color_Background_Comparison
                                             If VehCompData(xx).VehID = MainOptions.DefVehID Then
                                                 CoordY = 44 - (VehCompData(xx).FuelConsAvg / SkalaMax * 35) - G.MeasureString("X", SchriftartF).Height * 1.35
-                                                G.FillRectangle(BrushFill, CoordX + Breite * 0.5, CoordY, G.MeasureString(Format(VehCompData(xx).FuelConsAvg, "0.00"), SchriftartF).Width, G.MeasureString("X", SchriftartF).Height)
-                                                G.DrawString(Format(VehCompData(xx).FuelConsAvg, "0.00"), SchriftartF, BrushText, CoordX + Breite * 0.5, CoordY)
+                                                G.FillRectangle(BrushFill, CoordX + Breite * 0.5F, CoordY, G.MeasureString(Format(VehCompData(xx).FuelConsAvg, "0.00"), SchriftartF).Width, G.MeasureString("X", SchriftartF).Height)
+                                                G.DrawString(Format(VehCompData(xx).FuelConsAvg, "0.00"), SchriftartF, BrushText, CoordX + Breite * 0.5F, CoordY)
                                             Else
                                                 CoordY = 44 - (VehCompData(xx).FuelConsAvg / SkalaMax * 35) - G.MeasureString("X", Schriftart).Height * 1.35
-                                                G.FillRectangle(BrushFill, CoordX + Breite * 0.5, CoordY, G.MeasureString(Format(VehCompData(xx).FuelConsAvg, "0.00"), Schriftart).Width, G.MeasureString("X", SchriftartF).Height)
+                                                G.FillRectangle(BrushFill, CoordX + Breite * 0.5F, CoordY, G.MeasureString(Format(VehCompData(xx).FuelConsAvg, "0.00"), Schriftart).Width, G.MeasureString("X", SchriftartF).Height)
                                                 G.DrawString(Format(VehCompData(xx).FuelConsAvg, "0.00"), Schriftart, BrushText, CoordX + Breite * 0.5, CoordY)
                                             End If
                                         End If

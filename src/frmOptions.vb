@@ -37,6 +37,7 @@ Partial Public Class frmOptions
     Dim TempTableViewVehicles As New DataTable
     Dim RemoveVehID() As Integer
     Dim TempDLCateg() As String
+    Dim Order_Categ As Boolean = False
 
     ''' <summary>
     ''' InitializeComponent must run first, because until then every control field is Nothing and no

@@ -57,7 +57,7 @@ Partial Module mdlMiscFunctions
                     Categories(UBound(Categories)).Name = "Tanken"
             End Select
 
-            Categories(UBound(Categories)).Remarks = vbNullString
+            Categories(UBound(Categories)).Remarks = Nothing
 
         End If
 
@@ -692,6 +692,77 @@ Partial Module mdlMiscFunctions
     End Sub
 
     ''' <summary>
+    ''' Determines the period chosen in cmbPeriod: 0 the month and 1 the year of the main window's
+    ''' date, 2 all dates in column 1 of Table, 3 user defined (asked only when AskUser is True).
+    ''' No selection (-1), or no data, leaves the dates as they are.
+    ''' </summary>
+    Public Sub Determine_StartEndDates(ByRef StartDate As Date, ByRef EndDate As Date, ByVal Table As DataTable, ByVal cmbPeriod As ComboBox, ByVal AskUser As Boolean)
+        Dim Index As Integer
+
+        Select Case cmbPeriod.SelectedIndex
+            Case 0, 1
+                Determine_StartEndDates_MonthYear(StartDate, EndDate, FormMain.dtpDate.Value, cmbPeriod.SelectedIndex)
+            Case 2
+                If Not IsNothing(Table) Then
+                    For Index = 0 To Table.Rows.Count - 1
+                        If Index = 0 Or CDate(Table.Rows(Index).Item(1)).Date < StartDate Then StartDate = CDate(Table.Rows(Index).Item(1)).Date
+                        If Index = 0 Or CDate(Table.Rows(Index).Item(1)).Date > EndDate Then EndDate = CDate(Table.Rows(Index).Item(1)).Date
+                    Next
+                End If
+            Case 3
+                If AskUser = True Then Determine_StartEndDates_UserDefined(StartDate, EndDate)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' As Determine_StartEndDates, for the driver's log: the month or year of its start date picker,
+    ''' and for all data the earliest start and the latest end of TableDriverLog ("date | time").
+    ''' </summary>
+    Public Sub Determine_StartEndDates_DriverLog(ByRef StartDate As Date, ByRef EndDate As Date, ByVal cmbPeriod As ComboBox, ByVal AskUser As Boolean)
+        Dim Index As Integer
+        Dim DateStart As Date
+        Dim DateEnd As Date
+
+        Select Case cmbPeriod.SelectedIndex
+            Case 0, 1
+                Determine_StartEndDates_MonthYear(StartDate, EndDate, FormDriverLog.dtpDLStart.Value, cmbPeriod.SelectedIndex)
+            Case 2
+                If Not IsNothing(TableDriverLog) Then
+                    For Index = 0 To TableDriverLog.Rows.Count - 1
+                        DateStart = CDate(Trim(Split(TableDriverLog.Rows(Index).Item(0), "|")(0)))
+                        DateEnd = CDate(Trim(Split(TableDriverLog.Rows(Index).Item(1), "|")(0)))
+                        If Index = 0 Or DateStart < StartDate Then StartDate = DateStart
+                        If Index = 0 Or DateEnd > EndDate Then EndDate = DateEnd
+                    Next
+                End If
+            Case 3
+                If AskUser = True Then Determine_StartEndDates_UserDefined(StartDate, EndDate)
+        End Select
+    End Sub
+
+    'Monat (Period 0) oder Jahr (Period 1) des gewählten Datums
+    Private Sub Determine_StartEndDates_MonthYear(ByRef StartDate As Date, ByRef EndDate As Date, ByVal SelDate As Date, ByVal Period As Integer)
+        If Period = 0 Then
+            StartDate = New Date(SelDate.Year, SelDate.Month, 1)
+            EndDate = StartDate.AddMonths(1).AddDays(-1)
+        Else
+            StartDate = New Date(SelDate.Year, 1, 1)
+            EndDate = New Date(SelDate.Year, 12, 31)
+        End If
+    End Sub
+
+    'Benutzerdefinierter Zeitraum; Abbrechen lässt die Daten unverändert
+    Private Sub Determine_StartEndDates_UserDefined(ByRef StartDate As Date, ByRef EndDate As Date)
+        Dim FormStartEndDate As New frmMiscStartEndDate
+
+        FormStartEndDate.ItemStartDate = StartDate
+        FormStartEndDate.ItemEndDate = EndDate
+        FormStartEndDate.ShowDialog()
+        StartDate = CDate(FormStartEndDate.ItemStartDate).Date
+        EndDate = CDate(FormStartEndDate.ItemEndDate).Date
+    End Sub
+
+    ''' <summary>
     ''' Builds the logbook view with the entries whose date range touches [StartDate, EndDate]. All
     ''' columns are untyped, taken from the source captions.
     ''' </summary>
@@ -819,7 +890,7 @@ Partial Module mdlMiscFunctions
                             NewRow(0) = TableExpenses.Rows(Index).Item(0)
                             NewRow(1) = TableExpenses.Rows(Index).Item(1)
 
-                            If TableExpenses.Rows(Index).Item(0) = "Tanken" Or TableExpenses(Index).Item(0) = "Fuel" Then
+                            If TableExpenses.Rows(Index).Item(0) = "Tanken" Or TableExpenses.Rows(Index).Item(0) = "Fuel" Then
 
 
                                 ' A value of 0 means "not entered" and is left out of the text.
@@ -905,7 +976,7 @@ Partial Module mdlMiscFunctions
 
                 For Index = 0 To TableExp.Rows.Count - 1
 
-                    If CDate(TableExp.Rows(Index).Item(1)) >= StartDate And CDate(TableExp(Index).Item(1)) <= EndDate Then
+                    If CDate(TableExp.Rows(Index).Item(1)) >= StartDate And CDate(TableExp.Rows(Index).Item(1)) <= EndDate Then
 
                         NewRow = TableShowGraph.NewRow
 
@@ -1001,8 +1072,8 @@ Partial Module mdlMiscFunctions
                             ' Once a category's total is -1, because one of its currencies is
                             ' unknown, it stays -1 and later rows are not added to it.
                             If Summeneu.Rows(CategorieNummer).Item(1) > -1 Then
-                                If Factor_Currency(CStr(TableShowData(Index)(9))) > 0 Then
-                                    Summeneu.Rows(CategorieNummer).Item(1) = Summeneu.Rows(CategorieNummer).Item(1) + (CSng(TableShowData(Index)(8)) * Factor_Currency(CStr(TableShowData(Index)(9))))
+                                If Factor_Currency(CStr(TableShowData.Rows(Index)(9))) > 0 Then
+                                    Summeneu.Rows(CategorieNummer).Item(1) = Summeneu.Rows(CategorieNummer).Item(1) + (CSng(TableShowData.Rows(Index)(8)) * Factor_Currency(CStr(TableShowData.Rows(Index)(9))))
                                 Else
                                     Summeneu.Rows(CategorieNummer).Item(1) = -1
                                 End If
@@ -1014,8 +1085,8 @@ Partial Module mdlMiscFunctions
                             Summenneu_NewRow(0) = Typ
                             Summenneu_NewRow(1) = 0.0
 
-                            If Factor_Currency(CStr(TableShowData(Index)(9))) > 0 Then
-                                Summenneu_NewRow(1) = CSng(TableShowData(Index)(8)) * Factor_Currency(CStr(TableShowData(Index)(9)))
+                            If Factor_Currency(CStr(TableShowData.Rows(Index)(9))) > 0 Then
+                                Summenneu_NewRow(1) = CSng(TableShowData.Rows(Index)(8)) * Factor_Currency(CStr(TableShowData.Rows(Index)(9)))
                             Else
                                 ' -1 marks the total as not computable, the same marker
                                 ' GesamtSumme uses. These rows sort below every real total.
@@ -2301,9 +2372,9 @@ Partial Module mdlMiscFunctions
                                     End If
 
                                     ' Distance must be positive, otherwise consumption is 0.
-                                    If NewRow(1) > TableConsumption(LastIdx).Item(1) And LastFC > -1 Then
+                                    If NewRow(1) > TableConsumption.Rows(LastIdx).Item(1) And LastFC > -1 Then
 
-                                        LastDistDriven = CInt(NewRow(1) - TableConsumption(LastIdx).Item(1))
+                                        LastDistDriven = CInt(NewRow(1) - TableConsumption.Rows(LastIdx).Item(1))
 
                                         Select Case MainOptions.UnitFuelConsumption
                                             Case 0
