@@ -154,7 +154,7 @@ Partial Public Class frmEvaluation
 
     End Sub
 
-    Private Sub tabView_Click(sender As System.Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub tabView_Click(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles tabView.Click
 
         If Not MainOptions.FullVersion Then
 

@@ -75,7 +75,7 @@ Partial Public Class frmMain
     ''' inclusive. e.X/e.Y are relative to the clicked control and cmbPeriod.Left/Top to its parent,
     ''' so the test only lines up when both use the same origin.
     ''' </summary>
-    Private Sub tabEval_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub tabEval_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tabEval.Click
         If MainOptions.FullVersion = False Then
             If e.Button = MouseButtons.Left And e.Y >= cmbPeriod.Top And e.Y <= cmbPeriod.Top + cmbPeriod.Height And e.X >= cmbPeriod.Left And e.X <= cmbPeriod.Left + cmbPeriod.Width Then
                 With New frmAdvertiseFullVersion
