@@ -151,4 +151,172 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ''' <summary>Starts once, chooses the first vehicle and exits, so the next start has it as default.</summary>
+    Friend Shared Sub ChooseFirstVehicleAndExit()
+        Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
+            Main.cmbVehicle.SelectedIndex = 0
+            Main.tabMain.SelectedTab = Main.tabHome
+            Main.btnExit.PerformClick()
+        End Using
+    End Sub
+
+    Friend Shared Sub RightClickRow(Main As frmMain, Row As Integer)
+        Dim Y As Integer = Main.dgvMain.ColumnHeadersHeight + Row * Main.dgvMain.Rows(0).Height + Main.dgvMain.Rows(0).Height \ 2
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.dgvMain, {New MouseEventArgs(MouseButtons.Right, 1, 20, Y, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub TheRightClickMenuSetsChangesAndDropsAnEntrysRecurrence()
+        NewHome()
+        WriteVehicles("0;Golf;56000;False;0;0;True")
+        WriteCategories("Fuel", "Insurance")
+        WriteCosts(0, Cost("Insurance", #3/10/2024#, 0, 0, False, "Allianz", 300), Cost("Fuel", #3/20/2024#, 56000, 40.5, True, "", 65.3))
+        Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
+            Main.cmbVehicle.SelectedIndex = 0
+            Main.dtpDate.Value = #3/15/2024#
+            RightClickRow(Main, 1)
+            Assert.Null(Main.dgvMain.ContextMenuStrip)
+            RightClickRow(Main, 0)
+            Assert.Same(Main.cmnCarryOver, Main.dgvMain.ContextMenuStrip)
+            Assert.True(Main.dgvMain.Rows(0).Selected)
+
+            Main.cmnQuarterly.PerformClick()
+            Assert.Equal({"Insurance", "Allianz", "3_m"}, {CStr(TableCarryOverExpenses.Rows(0)(0)), CStr(TableCarryOverExpenses.Rows(0)(2)), CStr(TableCarryOverExpenses.Rows(0)(5))})
+            GetType(frmMain).GetMethod("cmnCarryOver_Opening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {Main.cmnCarryOver, New ComponentModel.CancelEventArgs})
+            Assert.True(Main.cmnQuarterly.Checked)
+            Assert.False(Main.cmnNotCarryOver.Checked)
+
+            Watcher.OnDialog(Of frmChangeCarryOverIncExpFix)(Sub(f)
+                                                                 f.cmbInterval.SelectedIndex = 5
+                                                                 f.nudInterval.Value = 2
+                                                                 f.cmbIntervSteps.SelectedIndex = 0
+                                                                 f.btnOK.PerformClick()
+                                                             End Sub)
+            Main.cmnUserDef.PerformClick()
+            Assert.Equal(1, TableCarryOverExpenses.Rows.Count)
+            Assert.Equal("2_d", CStr(TableCarryOverExpenses.Rows(0)(5)))
+
+            Main.cmnNotCarryOver.PerformClick()
+            Assert.Equal(0, TableCarryOverExpenses.Rows.Count)
+            Assert.Equal(2, TableExpenses.Rows.Count)
+            Main.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Starts the main window as a new process of the program would: with the vehicle tables
+    ''' still empty, not holding the ones a window of an earlier test left behind.
+    ''' </summary>
+    Friend Shared Function Restart() As frmMain
+        TableExpenses = New DataTable("Expenses")
+        TableCarryOverExpenses = New DataTable("CarryOverExp")
+        TableDriverLog = New DataTable("DriverLog")
+        Return StartMain()
+    End Function
+
+    <Fact>
+    Public Sub AtTheNextStartTheDueRecurringCostsAreOfferedAndTheTickedOnesBooked()
+        NewHome()
+        WriteVehicles("0;Golf;56000;False;0;0;True")
+        WriteCategories("Fuel", "Insurance", "Parking")
+        ChooseFirstVehicleAndExit()
+        WriteCosts(0, Cost("Insurance", Today.AddDays(-14), 0, 0, False, "Allianz", 300), Cost("Parking", Today.AddDays(-7), 0, 0, False, "City garage", 4.5))
+        File.WriteAllLines(HomePfad & "Costs/0_carry_over_exp.csv", {"Category;Date;Notes;Amount;Currency;Interval",
+            String.Join(";", "Insurance", CStr(Today.AddDays(-14)), "Allianz", CStr(300), "EUR", "1_w"),
+            String.Join(";", "Parking", CStr(Today.AddDays(-7)), "City garage", CStr(4.5), "EUR", "1_w")})
+        Using Watcher As New DialogWatcher
+            Dim Offered As New List(Of String)
+            Watcher.OnDialog(Of frmConfirmCarryOverExp)(Sub(f)
+                                                            For i = 0 To f.dgvCarryOver.Rows.Count - 1
+                                                                Offered.Add(CStr(f.dgvCarryOver.Item(1, i).Value) & " " & CDate(f.dgvCarryOver.Item(2, i).Value).ToString("yyyy-MM-dd"))
+                                                                If CStr(f.dgvCarryOver.Item(1, i).Value) = "Parking" Then f.dgvCarryOver.Item(0, i).Value = False
+                                                            Next
+                                                            f.btnOK.PerformClick()
+                                                        End Sub)
+            Using Main As frmMain = Restart()
+                Application.DoEvents()
+                Offered.Sort()
+                Assert.Equal({"Insurance " & Today.AddDays(-7).ToString("yyyy-MM-dd"), "Insurance " & Today.ToString("yyyy-MM-dd"), "Parking " & Today.ToString("yyyy-MM-dd")}, Offered)
+                Assert.Equal(3, TableExpenses.Rows.Cast(Of DataRow).Where(Function(r) CStr(r(0)) = "Insurance").Count())
+                Assert.Equal(1, TableExpenses.Rows.Cast(Of DataRow).Where(Function(r) CStr(r(0)) = "Parking").Count())
+                Assert.Equal({"Insurance"}, TableCarryOverExpenses.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+                Assert.True(MainOptions.CarryOverFixCosts)
+                Main.Close()
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AtStartAServiceDueIsShownAndItsDoneMileageStored()
+        NewHome()
+        WriteVehicles("0;Golf;56000;True;40000;15000;True")
+        ChooseFirstVehicleAndExit()
+        Using Watcher As New DialogWatcher
+            Dim Warning As String = ""
+            Watcher.OnDialog(Of frmServiceWarning)(Sub(f)
+                                                       Warning = f.lblWarning.Text
+                                                       f.chkServiceDone.Checked = True
+                                                       f.txtServiceAt.Text = "56000"
+                                                       f.btnOK.PerformClick()
+                                                   End Sub)
+            Using Main As frmMain = StartMain()
+                Application.DoEvents()
+                Assert.Contains("'Golf' is due for service since mileage 55000", Warning)
+                Main.tabMain.SelectedTab = Main.tabHome
+                Main.btnExit.PerformClick()
+            End Using
+        End Using
+        Assert.Contains("0;Golf;56000;True;56000;15000;True", File.ReadAllLines(HomePfad & "Preferences/VehicleList.csv"))
+    End Sub
+
+    <Fact>
+    Public Sub SwitchingVehiclesWritesTheOldOnesEntriesAndShowsTheNewOnes()
+        NewHome()
+        WriteVehicles("0;Golf;56000;False;0;0;True", "1;Polo;20000;False;0;0;True")
+        WriteCategories("Fuel", "Parking")
+        WriteCosts(1, Cost("Parking", #3/5/2024#, 0, 0, False, "Market", 2))
+        Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
+            Main.cmbVehicle.SelectedIndex = 0
+            Main.dtpDate.Value = #3/10/2024#
+            Main.cmbCategories.Text = "Fuel"
+            Main.txtAmount.Text = "50"
+            Main.btnAdd.PerformClick()
+            Assert.Equal({"Fuel"}, Column(Main, 0))
+
+            Main.cmbVehicle.SelectedIndex = 1
+            Assert.Equal(1, MainOptions.DefVehID)
+            Assert.Equal({"Market"}, Column(Main, 2))
+            Assert.Equal(2, File.ReadAllLines(HomePfad & "Costs/0_exp.csv").Length)
+            Assert.True(File.Exists(HomePfad & "DriverLog/0_driver_log.csv"))
+
+            Main.cmbVehicle.SelectedIndex = 0
+            Assert.Equal({"Fuel"}, Column(Main, 0))
+            Main.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewVehicleOpensTheOptionsOnTheVehiclesTabAndTheAddedVehicleIsChosen()
+        NewHome()
+        WriteVehicles("0;Golf;56000;False;0;0;True")
+        Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
+            Dim Tab As String = ""
+            Watcher.OnDialog(Of frmOptions)(Sub(f)
+                                                Tab = f.tabOptions.SelectedTab.Name
+                                                f.txtNewVehName.Text = "Twingo"
+                                                f.txtNewVehMil.Text = "1000"
+                                                f.btnNewVehAdd.PerformClick()
+                                                ' OK asks to save; posted, so the watcher answers that question from the dialog's own loop
+                                                f.BeginInvoke(New Action(AddressOf f.btnOK.PerformClick))
+                                            End Sub)
+            Main.btnNewVehicle.PerformClick()
+            Assert.Equal("tabVehicles", Tab)
+            Assert.Equal({"Golf", "Twingo"}, Main.cmbVehicle.Items.Cast(Of Object).Select(Function(i) CStr(i)))
+            Assert.Equal("Twingo", Main.cmbVehicle.Text)
+            Assert.Equal(1, MainOptions.DefVehID)
+            Assert.Contains("Do you want to save the changes?", Watcher.Messages)
+            Main.Close()
+        End Using
+    End Sub
+
 End Class
