@@ -319,4 +319,162 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheDatePickerMovesTheShownMonthOrYearAndASelectionShowsItsSubtotal()
+        NewHome()
+        WriteVehicles("0;Golf;56000;False;0;0;True")
+        WriteCategories("Fuel", "Parking")
+        WriteCosts(0, Cost("Parking", #2/5/2024#, 0, 0, False, "Market", 2), Cost("Parking", #3/5/2024#, 0, 0, False, "City garage", 4.5),
+                   Cost("Fuel", #3/20/2024#, 56000, 40.5, True, "", 65.3))
+        Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
+            Main.cmbVehicle.SelectedIndex = 0
+            Main.dtpDate.Value = #3/10/2024#
+            Assert.Equal({"City garage", "56000 km (" & CStr(40.5) & " l)"}, Column(Main, 2))
+            Main.dtpDate.Value = #2/10/2024#
+            Assert.Equal({"Market"}, Column(Main, 2))
+            Assert.Equal(Format(2, "0.00"), Main.lblSumValue.Text)
+
+            Main.cmbPeriod.SelectedIndex = 1
+            Main.dtpDate.Value = #7/1/2024#
+            Assert.Equal(3, Main.dgvMain.Rows.Count)
+            SelectRows(Main, 1, 2)
+            Assert.Equal("2 items selected   /   sub total: " & Format(69.8, "0.00") & " EUR", Main.lblSummary.Text)
+            Main.dgvMain.ClearSelection()
+            Assert.Equal("", Main.lblSummary.Text)
+            Main.Close()
+        End Using
+    End Sub
+
+    ''' <summary>Lets Handle drive the program's next file or folder dialog (Mono shows them all in one form type).</summary>
+    Friend Shared Sub OnFileDialog(Watcher As DialogWatcher, Handle As Action(Of Form))
+        Dim FormType As Type = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
+        GetType(DialogWatcher).GetMethod("OnDialog").MakeGenericMethod(FormType).Invoke(Watcher, {Handle})
+    End Sub
+
+    ''' <summary>Types Path into a file dialog's name box and presses its Open/Save button.</summary>
+    Friend Shared Sub ChooseFile(Dialog As FileDialog, Path As String)
+        Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Dialog), ComboBox).Text = Path
+        DirectCast(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Dialog), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheShownRowsAndImportReadsThemIntoTheCurrentVehicle()
+        NewHome()
+        WriteVehicles("0;Golf;56000;False;0;0;True", "1;Polo;20000;False;0;0;True")
+        WriteCategories("Fuel", "Parking")
+        WriteCosts(0, Cost("Parking", #2/5/2024#, 0, 0, False, "Market", 2), Cost("Parking", #3/5/2024#, 0, 0, False, "City garage", 4.5),
+                   Cost("Fuel", #3/20/2024#, 56000, 40.5, True, "", 65.3))
+        Dim Exported As String = Path.Combine(Path.GetDirectoryName(HomePfad.TrimEnd("/"c)), "Golf_2024_03.csv")
+        Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
+            Main.cmbVehicle.SelectedIndex = 0
+            Main.dtpDate.Value = #3/10/2024#
+            Dim Proposed As String = ""
+            OnFileDialog(Watcher, Sub(f)
+                                      Proposed = Main.sfdExport.FileName
+                                      ChooseFile(Main.sfdExport, Exported)
+                                  End Sub)
+            Main.tabMain.SelectedTab = Main.tabHome
+            Main.btnExport.PerformClick()
+            Assert.Equal("Golf_2024_03.csv", Proposed)
+            Assert.Equal({"Category;Date;Remarks;Amount;Currency",
+                          String.Join(";", "Parking", CStr(#3/5/2024#), "City garage", CStr(4.5), "EUR"),
+                          String.Join(";", "Fuel", CStr(#3/20/2024#), "56000 km (" & CStr(40.5) & " l)", CStr(65.3), "EUR")},
+                         File.ReadAllLines(Exported))
+
+            Main.cmbVehicle.SelectedIndex = 1
+            Watcher.OnDialog(Of frmImport)(Sub(f)
+                                               OnFileDialog(Watcher, Sub(d) ChooseFile(f.ofdImport, Exported))
+                                               f.rdbCSV.Checked = True
+                                               f.BeginInvoke(New Action(AddressOf f.btnOK.PerformClick))
+                                           End Sub)
+            Main.btnImport.PerformClick()
+            Assert.Equal({"Parking", "Fuel"}, Column(Main, 0))
+            Assert.Equal(56000, CInt(TableExpenses.Rows(1)(2)))
+            Assert.Equal(CSng(40.5), CSng(TableExpenses.Rows(1)(4)))
+            Assert.Equal(Format(69.8, "0.00"), Main.lblSumValue.Text)
+            Main.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFolderOfTheOlderReleaseIsImportedAsNewVehicles()
+        NewHome()
+        WriteVehicles("0;Golf;56000;False;0;0;True")
+        Dim Old As String = Path.Combine(Path.GetDirectoryName(HomePfad.TrimEnd("/"c)), "old")
+        Directory.CreateDirectory(Old & "/Preferences")
+        Directory.CreateDirectory(Old & "/Costs")
+        File.WriteAllLines(Old & "/Preferences/Fahrzeuge.km", {"Beetle", "", "120000", "", "3", "#"})
+        File.WriteAllLines(Old & "/Costs/3_Kosten.csv", {"Kategorie;Datum;Bemerkung;Menge;Voll;Betrag;Waehrung",
+            String.Join(";", "Tanken", CStr(#4/2/2009#), "119500", CStr(35.5), "True", CStr(50.2), "EUR"),
+            String.Join(";", "Parking", CStr(#4/3/2009#), "Station", "", "False", CStr(3), "EUR")})
+        Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
+            Watcher.OnDialog(Of frmImport)(Sub(f)
+                                               OnFileDialog(Watcher, Sub(d)
+                                                                         f.fbdImport.SelectedPath = Old
+                                                                         DirectCast(GetType(FolderBrowserDialog).GetField("okButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f.fbdImport), Button).PerformClick()
+                                                                     End Sub)
+                                               f.rdbOldRel.Checked = True
+                                               f.BeginInvoke(New Action(AddressOf f.btnOK.PerformClick))
+                                           End Sub)
+            Main.tabMain.SelectedTab = Main.tabHome
+            Main.btnImport.PerformClick()
+            Assert.Contains(Watcher.Messages, Function(m) m.StartsWith("The import of vehicle 'Beetle' was successful."))
+            Assert.Equal({"Golf", "Beetle"}, Main.cmbVehicle.Items.Cast(Of Object).Select(Function(i) CStr(i)))
+            Assert.Equal({"1", "Beetle", "120000"}, {CStr(TableVehicles.Rows(1)(0)), CStr(TableVehicles.Rows(1)(1)), CStr(TableVehicles.Rows(1)(2))})
+            Dim Costs As String() = File.ReadAllLines(HomePfad & "Costs/1_exp.csv")
+            Assert.Equal(3, Costs.Length)
+            Assert.StartsWith("Tanken;" & CStr(#4/2/2009#) & ";119500;km;" & CStr(35.5) & ";l;True;;" & CStr(50.2) & ";EUR", Costs(1))
+            Assert.StartsWith("Parking;" & CStr(#4/3/2009#) & ";0;km;0;l;False;Station;3;EUR", Costs(2))
+            Main.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheHeaderMenuResetsTheColumnWidths()
+        NewHome()
+        Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
+            For Each c As DataGridViewColumn In Main.dgvMain.Columns
+                c.Width = 200
+            Next
+            Assert.Same(Main.cmnHeader, Main.dgvMain.Columns(2).HeaderCell.ContextMenuStrip)
+            Main.cmnResetColWidth.PerformClick()
+            Assert.Equal({80, 75, 105, 50, 55}, Main.dgvMain.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Width))
+            Main.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AfterExitTheNextStartShowsTheSameVehiclesEntriesCategoriesAndOptions()
+        NewHome()
+        WriteVehicles("0;Golf;56000;False;0;0;True", "1;Polo;20000;False;0;0;True")
+        WriteCategories("Fuel", "Parking")
+        Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
+            Main.cmbVehicle.SelectedIndex = 1
+            Main.cmbCategories.Text = "Parking"
+            Main.txtNotes.Text = "Market"
+            Main.txtAmount.Text = "2"
+            Main.btnAdd.PerformClick()
+            Main.dgvMain.Columns(2).Width = 140
+            Main.tabMain.SelectedTab = Main.tabHome
+            Main.btnExit.PerformClick()
+            Assert.False(Main.Visible)
+        End Using
+        Categories = Nothing
+        TableVehicles = Nothing
+        TableNotes = Nothing
+        MainOptions = Nothing
+        Using Watcher As New DialogWatcher, Main As frmMain = Restart()
+            Assert.Equal({"Golf", "Polo"}, Main.cmbVehicle.Items.Cast(Of Object).Select(Function(i) CStr(i)))
+            Assert.Equal("Polo", Main.cmbVehicle.Text)
+            Assert.Equal({"Parking"}, Column(Main, 0))
+            Assert.Equal({"Fuel", "Parking"}, Main.cmbCategories.Items.Cast(Of Object).Select(Function(i) CStr(i)))
+            Assert.Equal(140, Main.dgvMain.Columns(2).Width)
+            Assert.Equal("English", MainOptions.Language)
+            Assert.Equal("Market", CStr(TableNotes.Rows(0)(1)))
+            Assert.Empty(Watcher.Messages)
+            Main.Close()
+        End Using
+    End Sub
+
 End Class
