@@ -136,6 +136,7 @@ Partial Public Class frmMain
         Dim check_existing As Boolean = False
         Dim newrow_selection As DataRow = Nothing
         Dim newrow_table_changeitem As DataRow = Nothing
+        Dim oldrow_table_expenses As DataRow = Nothing
         Dim tmp_TableViewExpenses As New DataTable
         Dim tmp_TableSelectionExpenses As New DataTable
         newrow_selection = Nothing
@@ -232,6 +233,8 @@ Partial Public Class frmMain
                         ChangeForm.ShowDialog()
                         ' The old row leaves TableExpenses before SelZeile_Einfuegen looks at the
                         ' table for the position and for an existing entry.
+                        oldrow_table_expenses = TableExpenses.NewRow
+                        oldrow_table_expenses.ItemArray = TableExpenses.Rows(ItemIndex).ItemArray
                         TableExpenses.Rows.RemoveAt(ItemIndex)
                         newrow_table_changeitem = TableExpenses.NewRow
                         newrow_table_changeitem(0) = ChangeForm.ItemCategory
@@ -256,8 +259,10 @@ Partial Public Class frmMain
                                     TableExpenses.Rows.Add(newrow_table_changeitem)
                                 End If
                             Else
-                                ' When check_existing comes back True, the handler returns here
-                                ' without re-running the period selection or refilling the grid.
+                                ' When check_existing comes back True (the date correction was
+                                ' cancelled), the old entry is put back unchanged and the handler
+                                ' returns without re-running the period selection or refilling the grid.
+                                TableExpenses.Rows.InsertAt(oldrow_table_expenses, ItemIndex)
                                 Exit Sub
                             End If
                         Else

@@ -477,4 +477,26 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CancellingTheDateCorrectionOfAChangedFuelEntryKeepsTheEntry()
+        NewHome()
+        WriteVehicles("0;Golf;56000;False;0;0;True")
+        WriteCosts(0, Cost("Fuel", #3/5/2024#, 50000, 30, True, "", 45), Cost("Fuel", #3/20/2024#, 56000, 40.5, True, "", 65.3))
+        Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
+            Main.cmbVehicle.SelectedIndex = 0
+            Main.dtpDate.Value = #3/10/2024#
+            Watcher.OnDialog(Of frmMainItemChange)(Sub(f)
+                                                       f.dtpDate.Value = #3/1/2024#
+                                                       f.btnOK.PerformClick()
+                                                   End Sub)
+            Watcher.Answer = DialogResult.Cancel
+            SelectRows(Main, 1)
+            Main.btnChange.PerformClick()
+            Assert.Contains(Watcher.Messages, Function(m) m.StartsWith("The date you entered does not fit the mileage."))
+            Assert.Equal({#3/5/2024#, #3/20/2024#}, TableExpenses.Rows.Cast(Of DataRow).Select(Function(r) CDate(r(1))))
+            Assert.Equal(56000, CInt(TableExpenses.Rows(1)(2)))
+            Main.Close()
+        End Using
+    End Sub
+
 End Class
