@@ -394,4 +394,104 @@ Partial Public Class frmDriverLog
 
 #End Region
 
+#Region "btnImport_Click - Exportiertes Fahrtenbuch (*.csv) einlesen und Fahrten einfügen"
+
+    ''' <summary>
+    ''' Reads a file as Export_DriverLog writes it with all twelve columns ticked and inserts each
+    ''' trip as btnAdd_Click does. A file of another layout, or a row whose dates or mileages don't
+    ''' parse, is refused and nothing is changed. Like export, import has no full-version check.
+    ''' </summary>
+    Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
+
+        Dim ImportTable As DataTable = Nothing
+        Dim NewRows As New List(Of DataRow)
+        Dim TempZeile As DataRow = Nothing
+        Dim Found As Boolean = False
+        Dim Selektiert As Integer = -1
+        Dim ErrorOut As Boolean = False
+
+        Try
+            ofdImportDriverLog.InitialDirectory = MainOptions.DefaultPath
+        Catch ex As Exception
+            ofdImportDriverLog.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        End Try
+
+        Select Case MainOptions.Language
+            Case "Deutsch"
+                ofdImportDriverLog.Filter = "CSV Dateien (*.csv)|*.csv"
+            Case "English"
+                ofdImportDriverLog.Filter = "CSV Files (*.csv)|*.csv"
+            Case Else
+                ofdImportDriverLog.Filter = "CSV Dateien (*.csv)|*.csv"
+        End Select
+
+        If ofdImportDriverLog.ShowDialog = Windows.Forms.DialogResult.OK Then
+            MainOptions.DefaultPath = Mid(ofdImportDriverLog.FileName, 1, ofdImportDriverLog.FileName.Length - GetFileNameFromPath(ofdImportDriverLog.FileName).Length)
+
+            ' Columns: start date, start time, end date, end time, start location, start mileage,
+            ' destination, end mileage, distance, type, purpose, people visited.
+            Import_CSV(ImportTable, ofdImportDriverLog.FileName)
+
+            If IsNothing(ImportTable) Then
+                ErrorOut = True
+            ElseIf ImportTable.Columns.Count <> 12 Then
+                ErrorOut = True
+            Else
+                ' All rows are checked and built first, so a refused file changes nothing.
+                For Each ImportRow As DataRow In ImportTable.Rows
+                    If Not (IsDate(Trim(ImportRow(0)) & " " & Trim(ImportRow(1))) And IsDate(Trim(ImportRow(2)) & " " & Trim(ImportRow(3))) And IsNumeric(ImportRow(5)) And IsNumeric(ImportRow(7))) Then
+                        ErrorOut = True
+                        Exit For
+                    End If
+                    ' As in btnAdd_Click, an end mileage below the start mileage is not taken.
+                    If CInt(ImportRow(7)) < CInt(ImportRow(5)) Then
+                        ErrorOut = True
+                        Exit For
+                    End If
+
+                    ' Built as in btnAdd_Click: "date | time", distance = end - start mileage.
+                    TempZeile = TableDriverLog.NewRow
+                    TempZeile(0) = CStr(CDate(Trim(ImportRow(0))).Date) & " | " & Trim(ImportRow(1))
+                    TempZeile(1) = CStr(CDate(Trim(ImportRow(2))).Date) & " | " & Trim(ImportRow(3))
+                    TempZeile(2) = ImportRow(4)
+                    TempZeile(3) = CStr(CInt(ImportRow(5)))
+                    TempZeile(4) = ImportRow(6)
+                    TempZeile(5) = CStr(CInt(ImportRow(7)))
+                    TempZeile(6) = CStr(CInt(ImportRow(7)) - CInt(ImportRow(5)))
+                    TempZeile(7) = ImportRow(9)
+                    TempZeile(8) = ImportRow(10)
+                    TempZeile(9) = ImportRow(11)
+                    NewRows.Add(TempZeile)
+                Next
+            End If
+
+            If ErrorOut = True Then
+                Select Case MainOptions.Language
+                    Case "Deutsch"
+                        MsgBox("Die Datei ist kein mit allen Spalten exportiertes Fahrtenbuch oder enthӓlt ungültige Datums- oder Tachometerangaben. Es wurde nichts importiert!", MsgBoxStyle.OkOnly, MsgTitle)
+                    Case "English"
+                        MsgBox("The file is not a driver's log exported with all columns, or it holds invalid dates or mileages. Nothing was imported!", MsgBoxStyle.OkOnly, MsgTitle)
+                    Case Else
+                        MsgBox("Die Datei ist kein mit allen Spalten exportiertes Fahrtenbuch oder enthӓlt ungültige Datums- oder Tachometerangaben. Es wurde nichts importiert!", MsgBoxStyle.OkOnly, MsgTitle)
+                End Select
+            Else
+                ' Each trip is placed by date as btnAdd_Click places a new one.
+                For Each TempZeile In NewRows
+                    SelZeile_Einfuegen_Fahrtenbuch(Selektiert, TempZeile, Found, True)
+                    If Selektiert > -1 And Found = False Then
+                        TableDriverLog.Rows.InsertAt(TempZeile, Selektiert)
+                    Else
+                        TableDriverLog.Rows.Add(TempZeile)
+                    End If
+                Next
+
+                cmbPeriod_SelectedIndexChanged(sender, e)
+                Show_DriverLog()
+            End If
+        End If
+
+    End Sub
+
+#End Region
+
 End Class
