@@ -17,19 +17,14 @@ End Class
 Public Class DriverLogTests
 
     ''' <summary>
-    ''' Starts the main window on a fresh data folder with one vehicle (mileage 12000) as the default,
-    ''' opens the driver's log with btnDriverLog and runs Job on it; the log is closed afterwards.
+    ''' Opens the driver's log from Main (a new StartWithVehicle by default) with btnDriverLog and
+    ''' runs Job on it; the log is closed afterwards.
     ''' A failure inside Job is raised here, after the log has closed.
     ''' </summary>
     Friend Shared Sub WithLog(Watcher As DialogWatcher, Job As Action(Of frmDriverLog), Optional Main As frmMain = Nothing)
         Dim Failure As Exception = Nothing
         Dim Own As Boolean = Main Is Nothing
-        If Own Then
-            NewHome()
-            Main = StartMain()
-            TableVehicles.Rows.Add(0, "Golf", 12000, False, 0, 0, True)
-            MainOptions.DefVehID = 0
-        End If
+        If Own Then Main = StartWithVehicle()
         Watcher.OnDialog(Of frmDriverLog)(Sub(f) Later(Function() f.Enabled, Sub()
                                                                             Try
                                                                                 Job(f)
@@ -43,6 +38,15 @@ Public Class DriverLogTests
         If Own Then Main.Close()
         If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
     End Sub
+
+    ''' <summary>Starts the main window on a fresh data folder with one default vehicle at 12000 km.</summary>
+    Friend Shared Function StartWithVehicle() As frmMain
+        NewHome()
+        Dim Main As frmMain = StartMain()
+        TableVehicles.Rows.Add(0, "Golf", 12000, False, 0, 0, True)
+        MainOptions.DefVehID = 0
+        Return Main
+    End Function
 
     ''' <summary>
     ''' Runs Action from its own timer once Ready holds, outside the watcher's tick, so the modal
@@ -123,6 +127,149 @@ Public Class DriverLogTests
         Assert.Equal(Before, After)
         Assert.Equal(Before, AfterRefused)
         File.Delete(CsvFile)
+    End Sub
+
+    <Fact>
+    Public Sub OpeningShowsTheWarningTakesTheVehiclesMileageAndInfoShowsTheWarningAgain()
+        Dim Mileage As String = Nothing
+        Using Watcher As New DialogWatcher
+            WithLog(Watcher, Sub(Log)
+                                 Mileage = Log.txtMileageStart.Text
+                                 Log.tabDLMenu.SelectedTab = Log.tabTools
+                                 Log.btnInfo.PerformClick()
+                             End Sub)
+            Assert.Equal(2, Watcher.Dialogs.Where(Function(d) d = "frmDriverLogWarning").Count())
+        End Using
+        Assert.Equal("12000", Mileage)
+    End Sub
+
+    <Fact>
+    Public Sub WithTheWarningSwitchedOffItShowsAfterFiveSkips()
+        Using Watcher As New DialogWatcher, Main As frmMain = StartWithVehicle()
+            MainOptions.DriverLogWarning = False
+            MainOptions.DriverLogNoWarningCount = DriverLogNoWarningCountLimit - 1
+            WithLog(Watcher, Sub(Log)
+                             End Sub, Main)
+            Assert.DoesNotContain("frmDriverLogWarning", Watcher.Dialogs)
+            Settle()
+            WithLog(Watcher, Sub(Log)
+                             End Sub, Main)
+            Assert.Contains("frmDriverLogWarning", Watcher.Dialogs)
+            Assert.Equal(0, MainOptions.DriverLogNoWarningCount)
+            Main.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AddedTripsLandInDateOrderWithTheirDistanceAndTheVehicleFollows()
+        Dim First As Date = New Date(Today.Year, Today.Month, 1)
+        Dim VehicleAfterFirst As Object = Nothing
+        Dim Rows, AfterRefused As String() 
+        Using Watcher As New DialogWatcher
+            WithLog(Watcher, Sub(Log)
+                                 AddTrip(Log, First.AddDays(1), "08:00", "09:00", 12000, 12042)
+                                 VehicleAfterFirst = TableVehicles.Rows(0)(2)
+                                 AddTrip(Log, First, "08:00", "09:00", 11900, 11950, Purpose:="Earlier")
+                                 Rows = Trips()
+                                 AddTrip(Log, First.AddDays(1), "10:00", "11:00", 12100, 12000)
+                                 AfterRefused = Trips()
+                             End Sub)
+            Assert.Contains(Watcher.Messages, Function(m) m.Contains("lower than at the beginning"))
+        End Using
+        Assert.Equal(12042, CInt(VehicleAfterFirst))
+        Assert.Equal(2, Rows.Length)
+        Assert.StartsWith(CStr(First) & " | 08:00;" & CStr(First) & " | 09:00;Home;11900;Office;11950;50;business;Earlier;Smith", Rows(0))
+        Assert.Contains(";12000;Office;12042;42;", Rows(1))
+        Assert.Equal(Rows, AfterRefused)
+    End Sub
+
+    <Fact>
+    Public Sub ATripIsChangedMovedAndDeleted()
+        Dim First As Date = New Date(Today.Year, Today.Month, 1)
+        Dim Changed, Moved, Deleted As String()
+        Using Watcher As New DialogWatcher
+            Watcher.OnDialog(Of frmDriverLogChangeItem)(Sub(c)
+                                                            c.txtPurpose.Text = "Changed"
+                                                            c.txtMileageEnd.Text = "12040"
+                                                            c.btnOK.PerformClick()
+                                                        End Sub)
+            WithLog(Watcher, Sub(Log)
+                                 AddTrip(Log, First, "08:00", "09:00", 12000, 12042, Purpose:="A")
+                                 AddTrip(Log, First, "10:00", "11:00", 12042, 12100, Purpose:="B")
+                                 Log.dgvDLTable.ClearSelection()
+                                 Log.dgvDLTable.Rows(0).Selected = True
+                                 Log.btnChange.PerformClick()
+                                 Changed = Trips()
+                                 Log.dgvDLTable.ClearSelection()
+                                 Log.dgvDLTable.Rows(1).Selected = True
+                                 Log.btnItemUp.PerformClick()
+                                 Moved = Trips()
+                                 Log.btnDelete.PerformClick()
+                                 Deleted = Trips()
+                             End Sub)
+        End Using
+        Assert.Contains(";12000;Office;12040;40;business;Changed;", Changed(0))
+        Assert.Contains(";B;", Moved(0))
+        Assert.Equal(1, Deleted.Length)
+        Assert.Contains(";Changed;", Deleted(0))
+    End Sub
+
+    <Fact>
+    Public Sub SelectedTripsAreSummed()
+        Dim First As Date = New Date(Today.Year, Today.Month, 1)
+        Dim Summary As String = Nothing
+        Using Watcher As New DialogWatcher
+            WithLog(Watcher, Sub(Log)
+                                 AddTrip(Log, First, "08:00", "09:00", 12000, 12042)
+                                 AddTrip(Log, First.AddDays(1), "10:00", "11:00", 12042, 12100)
+                                 Log.dgvDLTable.SelectAll()
+                                 Summary = Log.lblSummary.Text
+                             End Sub)
+        End Using
+        Assert.Equal("2 journeys selected / " & CStr(First) & " - " & CStr(First.AddDays(1)) & " / total 100 km traveled", Summary)
+    End Sub
+
+    <Fact>
+    Public Sub TheDatePickerMovesTheShownMonthAndThePeriodBoxShowsTheAdvert()
+        Dim First As Date = New Date(Today.Year, Today.Month, 1)
+        Dim ThisMonth, LastMonth As Integer
+        Dim Advert As String = Nothing
+        Using Watcher As New DialogWatcher
+            Watcher.OnDialog(Of frmAdvertiseFullVersion)(Sub(a)
+                                                             Advert = a.FunctionName
+                                                             a.Close()
+                                                         End Sub)
+            WithLog(Watcher, Sub(Log)
+                                 AddTrip(Log, First.AddMonths(-1), "08:00", "09:00", 12000, 12042)
+                                 AddTrip(Log, First, "08:00", "09:00", 12042, 12100)
+                                 ThisMonth = Log.dgvDLTable.Rows.Count
+                                 Log.dtpDLStart.Value = First.AddMonths(-1).AddDays(3)
+                                 LastMonth = Log.dgvDLTable.Rows.Count
+                                 JoinTests.ClickOn(Log.tabHome, Log.cmbPeriod)
+                             End Sub)
+        End Using
+        Assert.Equal(1, ThisMonth)
+        Assert.Equal(1, LastMonth)
+        Assert.Equal("User defined period of time", Advert)
+    End Sub
+
+    <Fact>
+    Public Sub ResetWidthsAndClosingKeepsTheWidthsAndTheDigits()
+        Dim Reset As Integer
+        Using Watcher As New DialogWatcher
+            WithLog(Watcher, Sub(Log)
+                                 Log.dgvDLTable.Columns(2).Width = 200
+                                 Log.cmnResetColWidth.PerformClick()
+                                 Reset = Log.dgvDLTable.Columns(2).Width
+                                 For Each Km In {12000, 12150, 12300, 12450}
+                                     AddTrip(Log, Today, "08:00", "09:00", Km, Km + 150)
+                                 Next
+                                 Log.dgvDLTable.Columns(4).Width = 222
+                             End Sub)
+        End Using
+        Assert.Equal(CInt(DefaultWidthStartLocation), Reset)
+        Assert.Equal(222, CInt(MainOptions.ColWidthDestination))
+        Assert.Equal(3, MainOptions.DriverLogSelectedDigits)
     End Sub
 
 End Class
