@@ -272,4 +272,34 @@ Public Class DriverLogTests
         Assert.Equal(3, MainOptions.DriverLogSelectedDigits)
     End Sub
 
+    ''' <summary>Types Text into Box as a user would: the text, then the key-up of its last key.</summary>
+    Private Shared Sub TypeInto(Box As TextBox, Text As String)
+        Box.Text = Text
+        Box.SelectionStart = Text.Length
+        GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, {New KeyEventArgs(Keys.A)})
+    End Sub
+
+    <Fact>
+    Public Sub PlacesPurposeAndPeopleAreSuggestedAfterARestart()
+        Dim Suggested As String() = Nothing
+        Using Watcher As New DialogWatcher
+            Using Main As frmMain = StartWithVehicle()
+                WithLog(Watcher, Sub(Log) AddTrip(Log, Today, "08:00", "09:00", 12000, 12042, "Hamburg", "Bremen", "Customer visit", "Miller"), Main)
+                Main.Close()
+            End Using
+            Settle()
+            Using Main As frmMain = StartMain()
+                WithLog(Watcher, Sub(Log)
+                                     TypeInto(Log.txtDLFrom, "Br")
+                                     TypeInto(Log.txtDLTo, "Ha")
+                                     TypeInto(Log.txtPurpose, "Cu")
+                                     TypeInto(Log.txtPeopleVis, "Mi")
+                                     Suggested = {Log.txtDLFrom.Text, Log.txtDLTo.Text, Log.txtPurpose.Text, Log.txtPeopleVis.Text}
+                                 End Sub, Main)
+                Main.Close()
+            End Using
+        End Using
+        Assert.Equal({"Bremen", "Hamburg", "Customer visit", "Miller"}, Suggested)
+    End Sub
+
 End Class
