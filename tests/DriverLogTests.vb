@@ -302,4 +302,31 @@ Public Class DriverLogTests
         Assert.Equal({"Bremen", "Hamburg", "Customer visit", "Miller"}, Suggested)
     End Sub
 
+    <Fact>
+    Public Sub RenamedColumnsFromTheOptionsShowInTheLog()
+        Dim Tab As String = Nothing
+        Dim Label, Header As String
+        Using Watcher As New DialogWatcher
+            Watcher.OnDialog(Of frmMiscChangeName)(Sub(n)
+                                                       n.txtName.Text = "Reason"
+                                                       n.btnOK.PerformClick()
+                                                   End Sub)
+            Watcher.OnDialog(Of frmOptions)(Sub(o) Later(Function() True, Sub()
+                                                                              Tab = o.tabOptions.SelectedTab.Name
+                                                                              o.lstDLCateg.SelectedIndex = 0
+                                                                              o.btnDLChange.PerformClick()
+                                                                              o.btnOK.PerformClick()
+                                                                          End Sub))
+            WithLog(Watcher, Sub(Log)
+                                 AddTrip(Log, Today, "08:00", "09:00", 12000, 12042)
+                                 GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Log.lblPurpose, {EventArgs.Empty})
+                                 Label = Log.lblPurpose.Text
+                                 Header = Log.dgvDLTable.Columns(8).HeaderText
+                             End Sub)
+        End Using
+        Assert.Equal("tabDriverLog", Tab)
+        Assert.Equal("Reason", Label)
+        Assert.Equal("Reason", Header)
+    End Sub
+
 End Class
