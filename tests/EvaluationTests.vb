@@ -1,0 +1,84 @@
+' The evaluation window's jobs, each through the real frmMain opening the real frmEvaluation
+' (OpenEvaluationWindow) on two vehicles made in Options and fills entered in the main window.
+Public Class EvaluationTests
+
+    ''' <summary>Adds vehicles (name, mileage pairs) in Options' vehicles tab, as the main window's "New..." opens it.</summary>
+    Friend Shared Sub AddVehicles(Main As frmMain, Watcher As DialogWatcher, ParamArray NameMileage() As String)
+        ' The program creates "Driverlog" but writes "DriverLog\": on a case-sensitive file system both must exist.
+        Directory.CreateDirectory(HomePfad & "DriverLog")
+        Watcher.OnDialog(Of frmOptions)(Sub(f)
+                                            For i As Integer = 0 To NameMileage.Length - 1 Step 2
+                                                f.txtNewVehName.Text = NameMileage(i)
+                                                f.txtNewVehMil.Text = NameMileage(i + 1)
+                                                f.btnNewVehAdd.PerformClick()
+                                            Next
+                                            ' After the watcher's tick, so it can answer the question OK asks.
+                                            f.BeginInvoke(New Action(AddressOf f.btnOK.PerformClick))
+                                        End Sub)
+        Main.btnNewVehicle.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Enters one cost in the main window for the chosen vehicle, as a user fills the fields and clicks Add.</summary>
+    Friend Shared Sub AddEntry(Main As frmMain, Vehicle As String, Category As String, Day As Date, Km As Integer, Litres As Single, Amount As Single)
+        Main.cmbVehicle.Text = Vehicle
+        Main.cmbCategories.Text = Category
+        Main.dtpDate.Value = Day
+        Main.txtMileage.Text = If(Km > 0, CStr(Km), "")
+        Main.txtFuelAmount.Text = If(Litres > 0, CStr(Litres), "")
+        Main.chkFull.Checked = True
+        Main.txtAmount.Text = CStr(Amount)
+        Main.btnAdd.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Golf: 10000, 10800 (48 l), 11200 (30 l) in March 2024; Polo: 20000, 20500 (35 l), 21000 (30 l).</summary>
+    Friend Shared Function StartWithTwoVehicles(Watcher As DialogWatcher) As frmMain
+        Dim Main As frmMain = StartMain()
+        AddVehicles(Main, Watcher, "Golf", "10000", "Polo", "20000")
+        AddEntry(Main, "Polo", "Fuel", #3/2/2024#, 20000, 40, 60)
+        AddEntry(Main, "Polo", "Fuel", #3/9/2024#, 20500, 35, 56)
+        AddEntry(Main, "Polo", "Fuel", #3/20/2024#, 21000, 30, 45)
+        AddEntry(Main, "Golf", "Fuel", #3/4/2024#, 10000, 50, 80)
+        AddEntry(Main, "Golf", "Fuel", #3/12/2024#, 10800, 48, 72)
+        AddEntry(Main, "Golf", "Fuel", #3/25/2024#, 11200, 30, 48)
+        Return Main
+    End Function
+
+    ''' <summary>Opens the evaluation with a main window button; Check runs while it is shown, then it is closed.</summary>
+    Friend Shared Sub OpenEvaluation(Watcher As DialogWatcher, Button As Button, Check As Action(Of frmEvaluation))
+        ' Check runs after the watcher's tick, so the watcher can answer the dialogs it opens.
+        Watcher.OnDialog(Of frmEvaluation)(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                                              Try
+                                                                                  Check(f)
+                                                                              Finally
+                                                                                  f.Close()
+                                                                              End Try
+                                                                          End Sub)))
+        Button.PerformClick()
+    End Sub
+
+    Friend Shared Function Consumption(Evaluation As frmEvaluation) As DataTable
+        Return DirectCast(GetType(frmEvaluation).GetField("TableConsumption", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Evaluation), DataTable)
+    End Function
+
+    <Fact>
+    Public Sub FuelConsumptionChartShowsTheDefaultVehiclesFills()
+        NewHome()
+        Using Watcher As New DialogWatcher, Main As frmMain = StartWithTwoVehicles(Watcher)
+            Dim Title As String = "", Rows As New List(Of Object())
+            OpenEvaluation(Watcher, Main.btnFuelConsumption, Sub(f)
+                                                                 Title = f.Text
+                                                                 Rows = Consumption(f).Rows.Cast(Of DataRow).Select(Function(r) r.ItemArray).ToList()
+                                                             End Sub)
+            Assert.Contains("frmEvaluation", Watcher.Dialogs)
+            Assert.StartsWith("Evaluation...fuel consumption...Golf", Title)
+            ' Golf only: 48 l over 800 km = 6.00 l/100km, 30 l over 400 km = 7.50; price 72/48 = 1.50 per l.
+            Assert.Equal(3, Rows.Count)
+            Assert.Equal({0.0F, 6.0F, 7.5F}, Rows.Select(Function(r) CSng(r(4))))
+            Assert.Equal(1.5F, CSng(Rows(1)(5)) / CSng(Rows(1)(2)), 3)
+            Main.Close()
+        End Using
+    End Sub
+
+End Class
