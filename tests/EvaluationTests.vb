@@ -2,8 +2,8 @@
 ' (OpenEvaluationWindow) on two vehicles made in Options and fills entered in the main window.
 Public Class EvaluationTests
 
-    ''' <summary>Adds vehicles (name, mileage pairs) in Options' vehicles tab, as the main window's "New..." opens it.</summary>
-    Friend Shared Sub AddVehicles(Main As frmMain, Watcher As DialogWatcher, ParamArray NameMileage() As String)
+    ''' <summary>Adds vehicles (name, mileage pairs) in Options' vehicles tab, as the main window's "New..." opens it, and a category.</summary>
+    Friend Shared Sub AddVehicles(Main As frmMain, Watcher As DialogWatcher, Category As String, ParamArray NameMileage() As String)
         ' The program creates "Driverlog" but writes "DriverLog\": on a case-sensitive file system both must exist.
         Directory.CreateDirectory(HomePfad & "DriverLog")
         Watcher.OnDialog(Of frmOptions)(Sub(f)
@@ -12,9 +12,17 @@ Public Class EvaluationTests
                                                 f.txtNewVehMil.Text = NameMileage(i + 1)
                                                 f.btnNewVehAdd.PerformClick()
                                             Next
-                                            ' After the watcher's tick, so it can answer the question OK asks.
-                                            f.BeginInvoke(New Action(AddressOf f.btnOK.PerformClick))
+                                            ' After the watcher's tick, so it can answer the dialogs these open.
+                                            f.BeginInvoke(New Action(Sub()
+                                                                         f.tabOptions.SelectedTab = f.tabGeneral
+                                                                         f.btnAddCateg.PerformClick()
+                                                                         f.btnOK.PerformClick()
+                                                                     End Sub))
                                         End Sub)
+        Watcher.OnDialog(Of frmMiscChangeName)(Sub(f)
+                                                   f.txtName.Text = Category
+                                                   f.btnOK.PerformClick()
+                                               End Sub)
         Main.btnNewVehicle.PerformClick()
         Application.DoEvents()
     End Sub
@@ -32,16 +40,20 @@ Public Class EvaluationTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Golf: 10000, 10800 (48 l), 11200 (30 l) in March 2024; Polo: 20000, 20500 (35 l), 21000 (30 l).</summary>
+    ''' <summary>
+    ''' Golf: 10000, 10800 (48 l), 11200 (30 l) and insurance 300 in March 2024, 200 for fuel;
+    ''' Polo: 20000, 20500 (35 l), 21000 (30 l), 161 for fuel.
+    ''' </summary>
     Friend Shared Function StartWithTwoVehicles(Watcher As DialogWatcher) As frmMain
         Dim Main As frmMain = StartMain()
-        AddVehicles(Main, Watcher, "Golf", "10000", "Polo", "20000")
+        AddVehicles(Main, Watcher, "Insurance", "Golf", "10000", "Polo", "20000")
         AddEntry(Main, "Polo", "Fuel", #3/2/2024#, 20000, 40, 60)
         AddEntry(Main, "Polo", "Fuel", #3/9/2024#, 20500, 35, 56)
         AddEntry(Main, "Polo", "Fuel", #3/20/2024#, 21000, 30, 45)
         AddEntry(Main, "Golf", "Fuel", #3/4/2024#, 10000, 50, 80)
         AddEntry(Main, "Golf", "Fuel", #3/12/2024#, 10800, 48, 72)
         AddEntry(Main, "Golf", "Fuel", #3/25/2024#, 11200, 30, 48)
+        AddEntry(Main, "Golf", "Insurance", #3/15/2024#, 0, 0, 300)
         Return Main
     End Function
 
@@ -77,6 +89,22 @@ Public Class EvaluationTests
             Assert.Equal(3, Rows.Count)
             Assert.Equal({0.0F, 6.0F, 7.5F}, Rows.Select(Function(r) CSng(r(4))))
             Assert.Equal(1.5F, CSng(Rows(1)(5)) / CSng(Rows(1)(2)), 3)
+            Main.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CostOverviewSumsTheCategoriesInTheDefaultCurrency()
+        NewHome()
+        Using Watcher As New DialogWatcher, Main As frmMain = StartWithTwoVehicles(Watcher)
+            Dim Title As String = "", Sums As New List(Of String)
+            OpenEvaluation(Watcher, Main.btnCostOverview, Sub(f)
+                                                              Title = f.Text
+                                                              Sums = TableCategorySum.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & "=" & CStr(CSng(r(1))) & " " & CStr(r(2))).ToList()
+                                                          End Sub)
+            Assert.StartsWith("Evaluation...cost overview...Golf", Title)
+            ' Highest first; the Polo's fuel is not in the Golf's overview.
+            Assert.Equal({"Insurance=300 EUR", "Fuel=200 EUR"}, Sums)
             Main.Close()
         End Using
     End Sub
