@@ -109,4 +109,51 @@ Public Class EvaluationTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FullVersionMileageChartShowsTheDistancesBetweenFills()
+        NewHome()
+        Using Watcher As New DialogWatcher, Main As frmMain = StartWithTwoVehicles(Watcher)
+            MainOptions.FullVersion = True
+            Try
+                Dim Title As String = "", Driven As New List(Of Integer)
+                OpenEvaluation(Watcher, Main.btnMileage, Sub(f)
+                                                             Title = f.Text
+                                                             Driven = Consumption(f).Rows.Cast(Of DataRow).Select(Function(r) CInt(r(7))).ToList()
+                                                         End Sub)
+                Assert.StartsWith("Evaluation...mileage...Golf", Title)
+                Assert.Equal({0, 800, 400}, Driven)
+            Finally
+                MainOptions.FullVersion = False
+            End Try
+            Main.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FullVersionComparisonShowsEachVehicleAndSelectAllTogglesThem()
+        NewHome()
+        Using Watcher As New DialogWatcher, Main As frmMain = StartWithTwoVehicles(Watcher)
+            MainOptions.FullVersion = True
+            Try
+                Dim Figures As New List(Of String), Ticks As New List(Of String), GridShown As Boolean
+                OpenEvaluation(Watcher, Main.btnComparison, Sub(f)
+                                                                GridShown = f.dgvComparison.Visible
+                                                                Figures = VehCompData.Select(Function(v) v.VehName & " " & v.FuelConsAvg.ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & v.Costs.Sum()).ToList()
+                                                                Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
+                                                                f.btnCompSelect.PerformClick()
+                                                                Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
+                                                            End Sub)
+                Assert.True(GridShown)
+                ' Averages of the fills: Golf (6 + 7.5) / 2, Polo (7 + 6) / 2; costs 200 + 300 and 161.
+                Assert.Equal({"Golf 6.75 500", "Polo 6.50 161"}, Figures)
+                Assert.Equal({"True,True", "False,False"}, Ticks)
+                ' Closing writes the choice back to the vehicle list.
+                Assert.All(TableVehicles.Rows.Cast(Of DataRow), Sub(r) Assert.False(CBool(r(6))))
+            Finally
+                MainOptions.FullVersion = False
+            End Try
+            Main.Close()
+        End Using
+    End Sub
+
 End Class
