@@ -70,6 +70,16 @@ Public Class EvaluationTests
         Button.PerformClick()
     End Sub
 
+    ''' <summary>Answers the next colour or file dialog (Mono shows it as CommonDialog's own form) with OK after Prepare.</summary>
+    Friend Shared Sub OnCommonDialog(Watcher As DialogWatcher, Prepare As Action)
+        Dim DialogType As Type = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
+        Dim Handler As Action(Of Form) = Sub(d)
+                                             Prepare()
+                                             d.DialogResult = DialogResult.OK
+                                         End Sub
+        GetType(DialogWatcher).GetMethod("OnDialog").MakeGenericMethod(DialogType).Invoke(Watcher, {Handler})
+    End Sub
+
     Friend Shared Function Consumption(Evaluation As frmEvaluation) As DataTable
         Return DirectCast(GetType(frmEvaluation).GetField("TableConsumption", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Evaluation), DataTable)
     End Function
@@ -135,14 +145,22 @@ Public Class EvaluationTests
         Using Watcher As New DialogWatcher, Main As frmMain = StartWithTwoVehicles(Watcher)
             MainOptions.FullVersion = True
             Try
-                Dim Figures As New List(Of String), Ticks As New List(Of String), GridShown As Boolean
+                Dim Figures As New List(Of String), Ticks As New List(Of String), GridShown As Boolean, RowColour As Drawing.Color
                 OpenEvaluation(Watcher, Main.btnComparison, Sub(f)
                                                                 GridShown = f.dgvComparison.Visible
                                                                 Figures = VehCompData.Select(Function(v) v.VehName & " " & v.FuelConsAvg.ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & v.Costs.Sum()).ToList()
                                                                 Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
                                                                 f.btnCompSelect.PerformClick()
                                                                 Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
+                                                                ' A double-click on the Polo's row picks its colour.
+                                                                OnCommonDialog(Watcher, Sub() f.cdlEvaluation.Color = Drawing.Color.Green)
+                                                                f.dgvComparison.ClearSelection()
+                                                                f.dgvComparison.Rows(1).Selected = True
+                                                                GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dgvComparison, {EventArgs.Empty})
+                                                                RowColour = f.dgvComparison.Item(1, 1).Style.BackColor
                                                             End Sub)
+                Assert.Equal(Drawing.Color.Green, RowColour)
+                Assert.Equal(Drawing.Color.Green, MainOptions.Color_Column_Comparison(1))
                 Assert.True(GridShown)
                 ' Averages of the fills: Golf (6 + 7.5) / 2, Polo (7 + 6) / 2; costs 200 + 300 and 161.
                 Assert.Equal({"Golf 6.75 500", "Polo 6.50 161"}, Figures)
