@@ -174,4 +174,38 @@ Public Class EvaluationTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FullVersionPeriodChangeInTheWindowRecomputesTheChart()
+        NewHome()
+        Using Watcher As New DialogWatcher, Main As frmMain = StartWithTwoVehicles(Watcher)
+            AddEntry(Main, "Golf", "Fuel", #2/20/2024#, 9500, 40, 64)
+            Main.dtpDate.Value = #3/15/2024#
+            MainOptions.FullVersion = True
+            Try
+                Dim Fills As New List(Of Integer), Titles As New List(Of String)
+                Watcher.OnDialog(Of frmMiscStartEndDate)(Sub(d)
+                                                             d.dtpStartDate.Value = #3/10/2024#
+                                                             d.dtpEndDate.Value = #3/31/2024#
+                                                             d.btnOK.PerformClick()
+                                                         End Sub)
+                OpenEvaluation(Watcher, Main.btnFuelConsumption, Sub(f)
+                                                                     Fills.Add(Consumption(f).Rows.Count)
+                                                                     f.cmbPeriod.SelectedIndex = 2
+                                                                     Fills.Add(Consumption(f).Rows.Count)
+                                                                     Titles.Add(f.Text)
+                                                                     f.cmbPeriod.SelectedIndex = 3
+                                                                     Fills.Add(Consumption(f).Rows.Count)
+                                                                     Titles.Add(f.Text)
+                                                                 End Sub)
+                ' The month holds 3 of the Golf's fills, all data 4, the user's 10 to 31 March 2.
+                Assert.Equal({3, 4, 2}, Fills)
+                Assert.EndsWith("(" & CStr(#2/20/2024#) & " - " & CStr(#3/25/2024#) & ")", Titles(0))
+                Assert.EndsWith("(" & CStr(#3/10/2024#) & " - " & CStr(#3/31/2024#) & ")", Titles(1))
+            Finally
+                MainOptions.FullVersion = False
+            End Try
+            Main.Close()
+        End Using
+    End Sub
+
 End Class
