@@ -70,15 +70,15 @@ Public Class EvaluationTests
         Button.PerformClick()
     End Sub
 
-    ''' <summary>Answers the next colour or file dialog (Mono shows it as CommonDialog's own form) with OK after Prepare.</summary>
-    Friend Shared Sub OnCommonDialog(Watcher As DialogWatcher, Prepare As Action)
+    ''' <summary>Lets Answer handle the next colour or file dialog (Mono shows it as CommonDialog's own form).</summary>
+    Friend Shared Sub OnCommonDialog(Watcher As DialogWatcher, Answer As Action(Of Form))
         Dim DialogType As Type = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
-        Dim Handler As Action(Of Form) = Sub(d)
-                                             Prepare()
-                                             d.DialogResult = DialogResult.OK
-                                         End Sub
-        GetType(DialogWatcher).GetMethod("OnDialog").MakeGenericMethod(DialogType).Invoke(Watcher, {Handler})
+        GetType(DialogWatcher).GetMethod("OnDialog").MakeGenericMethod(DialogType).Invoke(Watcher, {Answer})
     End Sub
+
+    Friend Shared Function AllControls(Parent As Control) As IEnumerable(Of Control)
+        Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
 
     Friend Shared Function Consumption(Evaluation As frmEvaluation) As DataTable
         Return DirectCast(GetType(frmEvaluation).GetField("TableConsumption", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Evaluation), DataTable)
@@ -153,7 +153,10 @@ Public Class EvaluationTests
                                                                 f.btnCompSelect.PerformClick()
                                                                 Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
                                                                 ' A double-click on the Polo's row picks its colour.
-                                                                OnCommonDialog(Watcher, Sub() f.cdlEvaluation.Color = Drawing.Color.Green)
+                                                                OnCommonDialog(Watcher, Sub(d)
+                                                                                                   f.cdlEvaluation.Color = Drawing.Color.Green
+                                                                                                   d.DialogResult = DialogResult.OK
+                                                                                               End Sub)
                                                                 f.dgvComparison.ClearSelection()
                                                                 f.dgvComparison.Rows(1).Selected = True
                                                                 GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dgvComparison, {EventArgs.Empty})
@@ -204,6 +207,30 @@ Public Class EvaluationTests
             Finally
                 MainOptions.FullVersion = False
             End Try
+            Main.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveChartWritesAnImageOfTheChartInTheChosenFormat()
+        NewHome()
+        Using Watcher As New DialogWatcher, Main As frmMain = StartWithTwoVehicles(Watcher)
+            Dim Folder As String = Path.GetDirectoryName(HomePfad.TrimEnd("/"c)) & "/", ChartSize As Drawing.Size
+            OpenEvaluation(Watcher, Main.btnCostOverview, Sub(f)
+                                                              ChartSize = f.picEvaluation.Size
+                                                              OnCommonDialog(Watcher, Sub(d)
+                                                                                                   ' The user types the name and clicks Save.
+                                                                                                   Dim Controls = AllControls(d).ToList()
+                                                                                                   Controls.OfType(Of ComboBox).First(Function(c) c.Text = "Capture.jpg").Text = Folder & "chart.png"
+                                                                                                   Controls.OfType(Of Button).First(Function(c) c.Text = "Save").PerformClick()
+                                                                                               End Sub)
+                                                              f.tabEvaluation.SelectedTab = f.tabHome
+                                                              f.btnSavePic.PerformClick()
+                                                          End Sub)
+            Using Saved As Drawing.Image = Drawing.Image.FromFile(Folder & "chart.png")
+                Assert.Equal(Drawing.Imaging.ImageFormat.Png.Guid, Saved.RawFormat.Guid)
+                Assert.Equal(ChartSize, Saved.Size)
+            End Using
             Main.Close()
         End Using
     End Sub
