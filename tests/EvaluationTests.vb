@@ -235,4 +235,47 @@ Public Class EvaluationTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub GraphicOptionsOkAppliesAndRedrawsCancelChangesNothing()
+        NewHome()
+        Using Watcher As New DialogWatcher, Main As frmMain = StartWithTwoVehicles(Watcher)
+            Dim Was As Boolean() = {MainOptions.Check_Column_Chart, MainOptions.Check_Chart_3D}
+            Try
+                Dim Tabs As New List(Of Integer), AfterCancel As Boolean(), Redraws As Integer
+                Dim ColumnsIn2D As Action(Of frmEvaluationOptions) = Sub(o)
+                                                                         Tabs.Add(o.tabEvalOptions.SelectedIndex)
+                                                                         o.rdbColChartOverv.Checked = True
+                                                                         o.chk3DPieOverv.Checked = False
+                                                                     End Sub
+                OpenEvaluation(Watcher, Main.btnCostOverview, Sub(f)
+                                                                  ' A double-click on the chart opens the options on the overview's tab.
+                                                                  Watcher.OnDialog(Of frmEvaluationOptions)(Sub(o)
+                                                                                                                ColumnsIn2D(o)
+                                                                                                                o.btnCancel.PerformClick()
+                                                                                                            End Sub)
+                                                                  GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.picEvaluation, {EventArgs.Empty})
+                                                                  AfterCancel = {MainOptions.Check_Column_Chart, MainOptions.Check_Chart_3D}
+                                                                  ' OK asks whether to save (the watcher says Yes), then the chart is redrawn.
+                                                                  Watcher.OnDialog(Of frmEvaluationOptions)(Sub(o)
+                                                                                                                ColumnsIn2D(o)
+                                                                                                                o.BeginInvoke(New Action(AddressOf o.btnOK.PerformClick))
+                                                                                                            End Sub)
+                                                                  AddHandler f.picEvaluation.Paint, Sub() Redraws += 1
+                                                                  f.tabEvaluation.SelectedTab = f.tabTools
+                                                                  f.btnOptions.PerformClick()
+                                                              End Sub)
+                Assert.Equal({1, 0}, Tabs)
+                Assert.Equal(Was, AfterCancel)
+                Assert.Contains("Do you want to save the changes?", Watcher.Messages)
+                Assert.True(MainOptions.Check_Column_Chart)
+                Assert.False(MainOptions.Check_Chart_3D)
+                Assert.True(Redraws > 0)
+            Finally
+                MainOptions.Check_Column_Chart = Was(0)
+                MainOptions.Check_Chart_3D = Was(1)
+            End Try
+            Main.Close()
+        End Using
+    End Sub
+
 End Class
