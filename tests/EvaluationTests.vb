@@ -4,8 +4,6 @@ Public Class EvaluationTests
 
     ''' <summary>Adds vehicles (name, mileage pairs) in Options' vehicles tab, as the main window's "New..." opens it, and a category.</summary>
     Friend Shared Sub AddVehicles(Main As frmMain, Watcher As DialogWatcher, Category As String, ParamArray NameMileage() As String)
-        ' The program creates "Driverlog" but writes "DriverLog\": on a case-sensitive file system both must exist.
-        Directory.CreateDirectory(HomePfad & "DriverLog")
         Watcher.OnDialog(Of frmOptions)(Sub(f)
                                             For i As Integer = 0 To NameMileage.Length - 1 Step 2
                                                 f.txtNewVehName.Text = NameMileage(i)
