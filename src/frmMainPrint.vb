@@ -243,6 +243,13 @@ Public Class frmMainPrint
         Dim SkipLines As Boolean = False
         Dim Fehler, Gewicht As Single
         Dim ClipRectangle As New Rectangle(0, 0, 0, 0)
+
+        PrintFont = New Font("Arial", 10, FontStyle.Regular)
+        PrintFontBold = New Font("Arial", 10, FontStyle.Bold)
+        FontBrush = New SolidBrush(Color.Black)
+        Brush_Gray = New SolidBrush(Color.Gray)
+        PrintPen = New Pen(Color.Black)
+        RelHeaderHeight = 2     'Kopfzeile: eine Zeile mit je einer halben Zeile Rand
         ' One line pitch, 1.2 times the height of "X" in the body font; a height of 15 gives 18.
         ' It is the unit for spacing and for the bottom-of-area checks.
         Fehler = CSng(e.Graphics.MeasureString("X", PrintFont).Height * 1.2)

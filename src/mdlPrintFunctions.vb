@@ -480,7 +480,7 @@ Module mdlPrintFunctions
                                     ' Color_Column_Overview, so colours repeat when there are more
                                     ' categories than colours.
                                     brush_column.Color = MainOptions.Color_Column_Overview(YTickCount)
-                                    test = degree + (mdlDataInOut.TableCategorySum.Rows(i).Item(1) / SumY) * 360
+                                    test = degree + (Table_CategSum.Rows(i).Item(1) / SumY) * 360
                                     Graphic.FillPie(brush_column, CSng(Rect_Frame.Left + (Rect_Frame.Width * 0.07)), CSng(Rect_Frame.Top + (Rect_Frame.Height * 0.2)), CSng(Rect_Frame.Height * 0.6), CSng(Rect_Frame.Height * 0.6), degree, test - degree)
                                     Graphic.DrawPie(pen_invisible, CSng(Rect_Frame.Left + (Rect_Frame.Width * 0.07)), CSng(Rect_Frame.Top + (Rect_Frame.Height * 0.2)), CSng(Rect_Frame.Height * 0.6), CSng(Rect_Frame.Height * 0.6), degree, test - degree)
                                     degree = test
@@ -684,8 +684,8 @@ Module mdlPrintFunctions
                                     Graphic.FillRectangle(brush_column, TextPosX, newYCoordinate, ColWidth, CSng(Table_CategSum.Rows(i).Item(1) / YInterValue * Rect_Frame.Height * 0.7))
                                     Graphic.DrawRectangle(pen_invisible, TextPosX, newYCoordinate, ColWidth, CSng(Table_CategSum.Rows(i).Item(1) / YInterValue * Rect_Frame.Height * 0.7))
                                 Else
-                                    newYCoordinate = CSng(CSng(Rect_Frame.Top + (Rect_Frame.Height * 0.88)) - mdlDataInOut.TableCategorySum.Rows(i).Item(1) / YInterValue * Rect_Frame.Height * 0.7)
-                                    Draw_3DColumn(Graphic, TextPosX, newYCoordinate, CSng(mdlDataInOut.TableCategorySum.Rows(i).Item(1) / YInterValue * Rect_Frame.Height * 0.7), YAxisLegendWidth, ColRefWidth, brush_column, pen_invisible)
+                                    newYCoordinate = CSng(CSng(Rect_Frame.Top + (Rect_Frame.Height * 0.88)) - Table_CategSum.Rows(i).Item(1) / YInterValue * Rect_Frame.Height * 0.7)
+                                    Draw_3DColumn(Graphic, TextPosX, newYCoordinate, CSng(Table_CategSum.Rows(i).Item(1) / YInterValue * Rect_Frame.Height * 0.7), YAxisLegendWidth, ColRefWidth, brush_column, pen_invisible)
                                 End If
                                 TextPosX = CSng(TextPosX + (1.5 * ColWidth))
                                 'Increment the data color index
