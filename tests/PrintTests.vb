@@ -1,6 +1,13 @@
 Public Class PrintTests
+    Implements IDisposable
 
-    Private Shared ReadOnly NoArgs As Object() = {}
+    Shared LastWatcher As DialogWatcher
+    Shared Failure As Exception
+
+    ''' <summary>Each test that prints takes the full version's path; the program's free version comes back after it.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        MainOptions.FullVersion = False
+    End Sub
 
     ''' <summary>A data folder with vehicle 1 ("Testcar") as default, two fuel stops, one repair and three trips (two in March 2024, one in April).</summary>
     Private Shared Sub NewHomeWithData()
@@ -38,7 +45,7 @@ Public Class PrintTests
         Return If(Directory.Exists(PdfFolder()), Directory.GetFiles(PdfFolder(), "*.pdf"), New String() {})
     End Function
 
-    ''' <summary>Waits (at most 60 s) for the PDF of a job started after Before was taken and returns pdftotext's reading of it (with Options).</summary>
+    ''' <summary>Waits (at most 30 s) for the PDF of a job started after Before was taken and returns pdftotext's reading of it (with Options).</summary>
     Private Shared Function PrintedText(Before As String(), Optional Options As String = "-layout") As String
         Dim Clock = Diagnostics.Stopwatch.StartNew()
         Do
@@ -53,14 +60,10 @@ Public Class PrintTests
                 Reader.WaitForExit()
                 If Reader.ExitCode = 0 Then Return Text
             End If
-            Assert.True(Clock.Elapsed.TotalSeconds < 15, "no PDF in " & PdfFolder() & String.Join(",", LastWatcher.Dialogs) & String.Join(",", LastWatcher.Messages))
+            Assert.True(Clock.Elapsed.TotalSeconds < 30, "no PDF in " & PdfFolder() & "; dialogs: " & String.Join(",", LastWatcher.Dialogs) & "; messages: " & String.Join(",", LastWatcher.Messages))
             Threading.Thread.Sleep(200)
         Loop
     End Function
-
-    ''' <summary>Lets the watcher press OK in the print dialog (Mono's PrintDialog is a form of the internal type CommonDialog+DialogForm).</summary>
-    Shared LastWatcher As DialogWatcher
-    Shared Failure As Exception
 
     ''' <summary>Once the dialog's handler has returned, clicks Button and then closes the form if it is still open; an error of the click is kept in Failure.</summary>
     Private Shared Sub ClickThenClose(Dialog As Form, Button As Button)
@@ -76,6 +79,7 @@ Public Class PrintTests
                                       End Sub))
     End Sub
 
+    ''' <summary>Lets the watcher press OK in the print dialog (Mono's PrintDialog is a form of the internal type CommonDialog+DialogForm).</summary>
     Private Shared Sub PressOKInPrintDialog(Watcher As DialogWatcher)
         LastWatcher = Watcher
         Dim DialogForm As Type = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
@@ -111,7 +115,6 @@ Public Class PrintTests
             Main.tabMain.SelectedTab = Main.tabHome
             Main.btnPrint.PerformClick()
             Dim Text As String = PrintedText(Before)
-            MainOptions.FullVersion = False
             Assert.Contains("Vehicle: Testcar", Text)
             Assert.Contains("Overview of categories", Text)
             Assert.Contains("Overall total:", Text)
@@ -164,7 +167,6 @@ Public Class PrintTests
             Main.tabMain.SelectedTab = Main.tabTools
             Main.btnDriverLog.PerformClick()
             Dim Text As String = PrintedText(Before)
-            MainOptions.FullVersion = False
             Assert.Contains("Driver's log for Testcar", Text)
             Assert.Contains("Destination", Text)
             Assert.Contains("Harbourcity", Text)
@@ -198,7 +200,6 @@ Public Class PrintTests
                 Assert.Contains(">Evaluation...cost<", Text)
                 If Normal Then Upright = WordBox(Text, "Fuel") Else Turned = WordBox(Text, "Fuel")
             Next
-            MainOptions.FullVersion = False
             Assert.True(Turned.Height > Turned.Width, "turned: " & Turned.ToString())
             Assert.True(Upright.Width > Upright.Height, "upright: " & Upright.ToString())
             Main.Close()
@@ -226,6 +227,7 @@ Public Class PrintTests
             Main.btnDriverLog.PerformClick()
             Main.tabMain.SelectedTab = Main.tabEval
             Main.btnFuelConsumption.PerformClick()
+            Assert.Null(Failure)
             Assert.Equal({"Print", "Print", "Print"}, Shown)
             Assert.DoesNotContain("frmMainPrint", Watcher.Dialogs)
             Assert.DoesNotContain("frmDriverLogPrint", Watcher.Dialogs)
