@@ -91,8 +91,9 @@ Partial Public Class frmOptions
             ChangeCurr.DefaultItemValue = TempCurrencies(lstCurr.SelectedIndex).Faktor
             ChangeCurr.ShowDialog()
 
-            ' Datum is updated and the list refreshed only when the rate actually changed.
-            If TempCurrencies(lstCurr.SelectedIndex).Faktor <> ChangeCurr.ItemValue Then
+            ' Datum is updated and the list refreshed only when the rate actually changed; Cancel
+            ' leaves ItemValue empty and keeps the rate.
+            If ChangeCurr.ItemValue <> "" AndAlso TempCurrencies(lstCurr.SelectedIndex).Faktor <> ChangeCurr.ItemValue Then
                 TempCurrencies(lstCurr.SelectedIndex).Faktor = ChangeCurr.ItemValue
                 TempCurrencies(lstCurr.SelectedIndex).Datum = Today
                 Show_Curr()

@@ -231,20 +231,19 @@ Module mdlDataInOut
 #Region "--- --- ---   Create home-page & required directories  --- --- ---"
 
     ''' <summary>
-    ''' Makes sure the home folder and its Costs, Driverlog and Preferences subfolders exist.
-    ''' Existing folders and their files are left untouched. Windows paths ignore case, so
-    ''' "Driverlog" also serves the "DriverLog\" paths.
+    ''' Makes sure the home folder and its Costs, DriverLog and Preferences subfolders exist.
+    ''' Existing folders and their files are left untouched.
     ''' </summary>
     Public Sub Create_Ordner()
 
         If Not Directory.Exists(HomePfad) Then
             Directory.CreateDirectory(HomePfad)
             Directory.CreateDirectory(HomePfad & "Costs")
-            Directory.CreateDirectory(HomePfad & "Driverlog")
+            Directory.CreateDirectory(HomePfad & "DriverLog")
             Directory.CreateDirectory(HomePfad & "Preferences")
         Else
             If Not Directory.Exists(HomePfad & "Costs") Then Directory.CreateDirectory(HomePfad & "Costs")
-            If Not Directory.Exists(HomePfad & "Driverlog") Then Directory.CreateDirectory(HomePfad & "Driverlog")
+            If Not Directory.Exists(HomePfad & "DriverLog") Then Directory.CreateDirectory(HomePfad & "DriverLog")
             If Not Directory.Exists(HomePfad & "Preferences") Then Directory.CreateDirectory(HomePfad & "Preferences")
         End If
 
