@@ -11,14 +11,14 @@ Public Class OptionsTests
     ''' Starts the main window on a fresh data folder. An empty folder leaves the category and
     ''' currency lists as an earlier test read them, so they start out empty as in a new process.
     ''' </summary>
-    Private Shared Function StartFresh() As frmMain
+    Friend Shared Function StartFresh() As frmMain
         Categories = Nothing
         Currencies = Nothing
         Return StartMain()
     End Function
 
     ''' <summary>Registers what the user does in the options dialog, then clicks the main window's button.</summary>
-    Private Shared Sub InOptions(Watcher As DialogWatcher, Main As frmMain, Work As Action(Of frmOptions))
+    Friend Shared Sub InOptions(Watcher As DialogWatcher, Main As frmMain, Work As Action(Of frmOptions))
         ' Posted rather than run in the watcher's tick, so the watcher still answers the dialogs the work opens.
         Watcher.OnDialog(Of frmOptions)(Sub(f) f.BeginInvoke(Sub() Work(f)))
         Main.tabMain.SelectedTab = Main.tabTools
