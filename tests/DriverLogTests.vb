@@ -3,13 +3,12 @@ Partial Public Class DialogWatcher
     ''' <summary>Answers Mono's open/save file dialogs by typing Path as the file name and pressing Open/Save.</summary>
     Public Sub OnFileDialogPick(Path As String)
         Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim FormType As Type = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
-        Handlers(FormType) = Sub(f)
-                                 Dim Owner = FormType.GetField("owner", Flags).GetValue(f)
-                                 CType(GetType(FileDialog).GetField("mwfFileView", Flags).GetValue(Owner), ListView).SelectedItems.Clear()
-                                 CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Owner), ComboBox).Text = Path
-                                 DriverLogTests.Later(Function() True, Sub() GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Flags).Invoke(Owner, {Nothing, EventArgs.Empty}))
-                             End Sub
+        OnCommonDialog(Sub(f)
+                           Dim Owner = f.GetType().GetField("owner", Flags).GetValue(f)
+                           CType(GetType(FileDialog).GetField("mwfFileView", Flags).GetValue(Owner), ListView).SelectedItems.Clear()
+                           CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Owner), ComboBox).Text = Path
+                           DriverLogTests.Later(Function() True, Sub() GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Flags).Invoke(Owner, {Nothing, EventArgs.Empty}))
+                       End Sub)
     End Sub
 
 End Class

@@ -68,12 +68,6 @@ Public Class EvaluationTests
         Button.PerformClick()
     End Sub
 
-    ''' <summary>Lets Answer handle the next colour or file dialog (Mono shows it as CommonDialog's own form).</summary>
-    Friend Shared Sub OnCommonDialog(Watcher As DialogWatcher, Answer As Action(Of Form))
-        Dim DialogType As Type = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
-        GetType(DialogWatcher).GetMethod("OnDialog").MakeGenericMethod(DialogType).Invoke(Watcher, {Answer})
-    End Sub
-
     Friend Shared Function AllControls(Parent As Control) As IEnumerable(Of Control)
         Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
@@ -151,7 +145,7 @@ Public Class EvaluationTests
                                                                 f.btnCompSelect.PerformClick()
                                                                 Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
                                                                 ' A double-click on the Polo's row picks its colour.
-                                                                OnCommonDialog(Watcher, Sub(d)
+                                                                Watcher.OnCommonDialog(Sub(d)
                                                                                                    f.cdlEvaluation.Color = Drawing.Color.Green
                                                                                                    d.DialogResult = DialogResult.OK
                                                                                                End Sub)
@@ -216,7 +210,7 @@ Public Class EvaluationTests
             Dim Folder As String = Path.GetDirectoryName(HomePfad.TrimEnd("/"c)) & "/", ChartSize As Drawing.Size
             OpenEvaluation(Watcher, Main.btnCostOverview, Sub(f)
                                                               ChartSize = f.picEvaluation.Size
-                                                              OnCommonDialog(Watcher, Sub(d)
+                                                              Watcher.OnCommonDialog(Sub(d)
                                                                                                    ' The user types the name and clicks Save.
                                                                                                    Dim Controls = AllControls(d).ToList()
                                                                                                    Controls.OfType(Of ComboBox).First(Function(c) c.Text = "Capture.jpg").Text = Folder & "chart.png"

@@ -345,12 +345,6 @@ Public Class MainWindowTests
         End Using
     End Sub
 
-    ''' <summary>Lets Handle drive the program's next file or folder dialog (Mono shows them all in one form type).</summary>
-    Friend Shared Sub OnFileDialog(Watcher As DialogWatcher, Handle As Action(Of Form))
-        Dim FormType As Type = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
-        GetType(DialogWatcher).GetMethod("OnDialog").MakeGenericMethod(FormType).Invoke(Watcher, {Handle})
-    End Sub
-
     ''' <summary>Types Path into a file dialog's name box and presses its Open/Save button.</summary>
     Friend Shared Sub ChooseFile(Dialog As FileDialog, Path As String)
         Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
@@ -370,7 +364,7 @@ Public Class MainWindowTests
             Main.cmbVehicle.SelectedIndex = 0
             Main.dtpDate.Value = #3/10/2024#
             Dim Proposed As String = ""
-            OnFileDialog(Watcher, Sub(f)
+            Watcher.OnCommonDialog(Sub(f)
                                       Proposed = Main.sfdExport.FileName
                                       ChooseFile(Main.sfdExport, Exported)
                                   End Sub)
@@ -384,7 +378,7 @@ Public Class MainWindowTests
 
             Main.cmbVehicle.SelectedIndex = 1
             Watcher.OnDialog(Of frmImport)(Sub(f)
-                                               OnFileDialog(Watcher, Sub(d) ChooseFile(f.ofdImport, Exported))
+                                               Watcher.OnCommonDialog(Sub(d) ChooseFile(f.ofdImport, Exported))
                                                f.rdbCSV.Checked = True
                                                f.BeginInvoke(New Action(AddressOf f.btnOK.PerformClick))
                                            End Sub)
@@ -410,7 +404,7 @@ Public Class MainWindowTests
             String.Join(";", "Parking", CStr(#4/3/2009#), "Station", "", "False", CStr(3), "EUR")})
         Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
             Watcher.OnDialog(Of frmImport)(Sub(f)
-                                               OnFileDialog(Watcher, Sub(d)
+                                               Watcher.OnCommonDialog(Sub(d)
                                                                          f.fbdImport.SelectedPath = Old
                                                                          DirectCast(GetType(FolderBrowserDialog).GetField("okButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f.fbdImport), Button).PerformClick()
                                                                      End Sub)

@@ -82,12 +82,7 @@ Public Class PrintTests
     ''' <summary>Lets the watcher press OK in the print dialog (Mono's PrintDialog is a form of the internal type CommonDialog+DialogForm).</summary>
     Private Shared Sub PressOKInPrintDialog(Watcher As DialogWatcher)
         LastWatcher = Watcher
-        Dim DialogForm As Type = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
-        GetType(PrintTests).GetMethod("OnDialogOfType", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).MakeGenericMethod(DialogForm).Invoke(Nothing, {Watcher, New Action(Of Form)(Sub(f) CType(f.AcceptButton, Button).PerformClick())})
-    End Sub
-
-    Private Shared Sub OnDialogOfType(Of T As Form)(Watcher As DialogWatcher, Handler As Action(Of Form))
-        Watcher.OnDialog(Of T)(Sub(f) Handler(f))
+        Watcher.OnCommonDialog(Sub(f) CType(f.AcceptButton, Button).PerformClick())
     End Sub
 
     ''' <summary>Width and height of the first word box that pdftotext -bbox gives for Word.</summary>

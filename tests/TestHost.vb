@@ -43,6 +43,11 @@ Public Class DialogWatcher
         Handlers(GetType(T)) = Sub(f) Handler(DirectCast(f, T))
     End Sub
 
+    ''' <summary>Lets Handler answer the next file, print or colour dialog: Mono shows them all as CommonDialog's own form.</summary>
+    Public Sub OnCommonDialog(Handler As Action(Of Form))
+        Handlers(GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)) = Handler
+    End Sub
+
     Private Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
         Handled.RemoveAll(Function(f) f.IsDisposed OrElse Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
