@@ -310,9 +310,9 @@ Partial Public Class frmDriverLog
                     TempZeile = TableDriverLog.NewRow
 
                     ' The date comes from the dialog's StartDate and EndDate, while the time comes
-                    ' from its time pickers.
-                    TempZeile(0) = CStr(frmDLC.StartDate.Date) & " | " & frmDLC.dtpDLTimeStart.Text
-                    TempZeile(1) = CStr(frmDLC.EndDate.Date) & " | " & frmDLC.dtpDLTimeEnd.Text
+                    ' from its time pickers' Value in their own format (a closed dialog's Text is empty).
+                    TempZeile(0) = CStr(frmDLC.StartDate.Date) & " | " & frmDLC.dtpDLTimeStart.Value.ToString(frmDLC.dtpDLTimeStart.CustomFormat)
+                    TempZeile(1) = CStr(frmDLC.EndDate.Date) & " | " & frmDLC.dtpDLTimeEnd.Value.ToString(frmDLC.dtpDLTimeEnd.CustomFormat)
                     TempZeile(2) = frmDLC.StartLocation
                     TempZeile(3) = frmDLC.StartKm
                     TempZeile(4) = frmDLC.Destination

@@ -194,8 +194,10 @@ Partial Public Class frmEvaluation
 
         End If
 
-        ' Runs even when the dialog was cancelled, so the grid always shows the current colours.
+        ' Runs even when the dialog was cancelled, so the grid and chart always show the current colours.
         Show_VehicleComparisonTable()
+
+        DrawChart()
 
     End Sub
 

@@ -96,9 +96,11 @@ Partial Public Class frmOptions
             If ChangeCurr.ItemValue <> "" AndAlso TempCurrencies(lstCurr.SelectedIndex).Faktor <> ChangeCurr.ItemValue Then
                 TempCurrencies(lstCurr.SelectedIndex).Faktor = ChangeCurr.ItemValue
                 TempCurrencies(lstCurr.SelectedIndex).Datum = Today
+                ' Show_Curr clears the list, so the selection is put back; selecting it again
+                ' runs the selection handler, which shows the new rate in the overview label.
+                Dim SelCurr As Integer = lstCurr.SelectedIndex
                 Show_Curr()
-                ' Re-runs the selection handler so the overview label shows the new rate.
-                lstCurr_SelectedIndexChanged(sender, e)
+                lstCurr.SelectedIndex = SelCurr
             End If
         End If
     End Sub

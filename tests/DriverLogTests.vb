@@ -208,6 +208,7 @@ Public Class DriverLogTests
                              End Sub)
         End Using
         Assert.Contains(";12000;Office;12040;40;business;Changed;", Changed(0))
+        Assert.StartsWith(CStr(First) & " | 08:00;" & CStr(First) & " | 09:00;", Changed(0))
         Assert.Contains(";B;", Moved(0))
         Assert.Equal(1, Deleted.Length)
         Assert.Contains(";Changed;", Deleted(0))

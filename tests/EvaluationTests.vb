@@ -137,12 +137,10 @@ Public Class EvaluationTests
         Using Watcher As New DialogWatcher, Main As frmMain = StartWithTwoVehicles(Watcher)
             MainOptions.FullVersion = True
             Try
-                Dim Figures As New List(Of String), Ticks As New List(Of String), GridShown As Boolean, RowColour As Drawing.Color
+                Dim Figures As New List(Of String), Ticks As New List(Of String), GridShown As Boolean, RowColour As Drawing.Color, GreenInChart As Boolean
                 OpenEvaluation(Watcher, Main.btnComparison, Sub(f)
                                                                 GridShown = f.dgvComparison.Visible
                                                                 Figures = VehCompData.Select(Function(v) v.VehName & " " & v.FuelConsAvg.ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & v.Costs.Sum()).ToList()
-                                                                Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
-                                                                f.btnCompSelect.PerformClick()
                                                                 Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
                                                                 ' A double-click on the Polo's row picks its colour.
                                                                 Watcher.OnCommonDialog(Sub(d)
@@ -153,8 +151,17 @@ Public Class EvaluationTests
                                                                 f.dgvComparison.Rows(1).Selected = True
                                                                 GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dgvComparison, {EventArgs.Empty})
                                                                 RowColour = f.dgvComparison.Item(1, 1).Style.BackColor
+                                                                ' The handler itself redraws the chart (no later repaint is awaited): the Polo's column shows the new colour on the screen.
+                                                                Dim Box As Drawing.Rectangle = f.picEvaluation.RectangleToScreen(f.picEvaluation.ClientRectangle)
+                                                                Using Shot As New Drawing.Bitmap(Box.Width, Box.Height), g As Drawing.Graphics = Drawing.Graphics.FromImage(Shot)
+                                                                    g.CopyFromScreen(Box.Location, Drawing.Point.Empty, Box.Size)
+                                                                    GreenInChart = Enumerable.Range(0, Box.Width * Box.Height).Any(Function(i) Shot.GetPixel(i Mod Box.Width, i \ Box.Width).ToArgb() = Drawing.Color.Green.ToArgb())
+                                                                End Using
+                                                                f.btnCompSelect.PerformClick()
+                                                                Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
                                                             End Sub)
                 Assert.Equal(Drawing.Color.Green, RowColour)
+                Assert.True(GreenInChart)
                 Assert.Equal(Drawing.Color.Green, MainOptions.Color_Column_Comparison(1))
                 Assert.True(GridShown)
                 ' Averages of the fills: Golf (6 + 7.5) / 2, Polo (7 + 6) / 2; costs 200 + 300 and 161.

@@ -191,6 +191,7 @@ Public Class OptionsTests
     <Fact>
     Public Sub CurrencyRateChangeDefaultAndRemoval()
         NewHome()
+        Dim Overview As String = Nothing
         Using Watcher As New DialogWatcher
             Dim Main As frmMain = StartFresh()
             InOptions(Watcher, Main, Sub(f)
@@ -209,6 +210,7 @@ Public Class OptionsTests
                                                                                      v.btnOK.PerformClick()
                                                                                  End Sub)
                                          f.btnCurrChange.PerformClick()
+                                         Overview = f.lblCurrOverview.Text
                                          f.cmbCurrDefCurr.SelectedItem = "CHF"
                                          f.lstCurr.SelectedIndex = 2
                                          f.btnCurrRemove.PerformClick()
@@ -220,6 +222,7 @@ Public Class OptionsTests
             Assert.Equal({"EUR", "USD", "CHF"}, Currencies.Select(Function(c) c.Name))
             Assert.Equal(0.9F, Currencies(1).Faktor)
             Assert.Equal(1.1F, Currencies(2).Faktor)
+            Assert.Equal("1 CHF = " & Format(1.1F, "0.0000") & " EUR", Overview)
             Assert.Equal("CHF", MainOptions.DefCurr.Name)
             Assert.Equal(1.1F, MainOptions.DefCurr.Faktor)
             Assert.Equal("CHF", Main.lblAmountCurr.Text)
