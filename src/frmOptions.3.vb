@@ -98,9 +98,9 @@ Partial Public Class frmOptions
                 TempCurrencies(lstCurr.SelectedIndex).Datum = Today
                 ' Show_Curr clears the list, so the selection is put back; selecting it again
                 ' runs the selection handler, which shows the new rate in the overview label.
-                Dim SelCurr As Integer = lstCurr.SelectedIndex
+                Dim SelIndex As Integer = lstCurr.SelectedIndex
                 Show_Curr()
-                lstCurr.SelectedIndex = SelCurr
+                lstCurr.SelectedIndex = SelIndex
             End If
         End If
     End Sub
