@@ -1,6 +1,12 @@
 ' The evaluation window's jobs, each through the real frmMain opening the real frmEvaluation
 ' (OpenEvaluationWindow) on two vehicles made in Options and fills entered in the main window.
 Public Class EvaluationTests
+    Implements IDisposable
+
+    ''' <summary>Each full-version test takes that path; the program's free version comes back after it.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        MainOptions.FullVersion = False
+    End Sub
 
     ''' <summary>Adds vehicles (name, mileage pairs) in Options' vehicles tab, as the main window's "New..." opens it, and a category.</summary>
     Friend Shared Sub AddVehicles(Main As frmMain, Watcher As DialogWatcher, Category As String, ParamArray NameMileage() As String)
@@ -116,17 +122,13 @@ Public Class EvaluationTests
         NewHome()
         Using Watcher As New DialogWatcher, Main As frmMain = StartWithTwoVehicles(Watcher)
             MainOptions.FullVersion = True
-            Try
-                Dim Title As String = "", Driven As New List(Of Integer)
-                OpenEvaluation(Watcher, Main.btnMileage, Sub(f)
-                                                             Title = f.Text
-                                                             Driven = Consumption(f).Rows.Cast(Of DataRow).Select(Function(r) CInt(r(7))).ToList()
-                                                         End Sub)
-                Assert.StartsWith("Evaluation...mileage...Golf", Title)
-                Assert.Equal({0, 800, 400}, Driven)
-            Finally
-                MainOptions.FullVersion = False
-            End Try
+            Dim Title As String = "", Driven As New List(Of Integer)
+            OpenEvaluation(Watcher, Main.btnMileage, Sub(f)
+                                                         Title = f.Text
+                                                         Driven = Consumption(f).Rows.Cast(Of DataRow).Select(Function(r) CInt(r(7))).ToList()
+                                                     End Sub)
+            Assert.StartsWith("Evaluation...mileage...Golf", Title)
+            Assert.Equal({0, 800, 400}, Driven)
             Main.Close()
         End Using
     End Sub
@@ -136,42 +138,38 @@ Public Class EvaluationTests
         NewHome()
         Using Watcher As New DialogWatcher, Main As frmMain = StartWithTwoVehicles(Watcher)
             MainOptions.FullVersion = True
-            Try
-                Dim Figures As New List(Of String), Ticks As New List(Of String), GridShown As Boolean, RowColour As Drawing.Color, GreenInChart As Boolean
-                OpenEvaluation(Watcher, Main.btnComparison, Sub(f)
-                                                                GridShown = f.dgvComparison.Visible
-                                                                Figures = VehCompData.Select(Function(v) v.VehName & " " & v.FuelConsAvg.ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & v.Costs.Sum()).ToList()
-                                                                Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
-                                                                ' A double-click on the Polo's row picks its colour.
-                                                                Watcher.OnCommonDialog(Sub(d)
-                                                                                                   f.cdlEvaluation.Color = Drawing.Color.Green
-                                                                                                   d.DialogResult = DialogResult.OK
-                                                                                               End Sub)
-                                                                f.dgvComparison.ClearSelection()
-                                                                f.dgvComparison.Rows(1).Selected = True
-                                                                GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dgvComparison, {EventArgs.Empty})
-                                                                RowColour = f.dgvComparison.Item(1, 1).Style.BackColor
-                                                                ' The handler itself redraws the chart (no later repaint is awaited): the Polo's column shows the new colour on the screen.
-                                                                Dim Box As Drawing.Rectangle = f.picEvaluation.RectangleToScreen(f.picEvaluation.ClientRectangle)
-                                                                Using Shot As New Drawing.Bitmap(Box.Width, Box.Height), g As Drawing.Graphics = Drawing.Graphics.FromImage(Shot)
-                                                                    g.CopyFromScreen(Box.Location, Drawing.Point.Empty, Box.Size)
-                                                                    GreenInChart = Enumerable.Range(0, Box.Width * Box.Height).Any(Function(i) Shot.GetPixel(i Mod Box.Width, i \ Box.Width).ToArgb() = Drawing.Color.Green.ToArgb())
-                                                                End Using
-                                                                f.btnCompSelect.PerformClick()
-                                                                Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
-                                                            End Sub)
-                Assert.Equal(Drawing.Color.Green, RowColour)
-                Assert.True(GreenInChart)
-                Assert.Equal(Drawing.Color.Green, MainOptions.Color_Column_Comparison(1))
-                Assert.True(GridShown)
-                ' Averages of the fills: Golf (6 + 7.5) / 2, Polo (7 + 6) / 2; costs 200 + 300 and 161.
-                Assert.Equal({"Golf 6.75 500", "Polo 6.50 161"}, Figures)
-                Assert.Equal({"True,True", "False,False"}, Ticks)
-                ' Closing writes the choice back to the vehicle list.
-                Assert.All(TableVehicles.Rows.Cast(Of DataRow), Sub(r) Assert.False(CBool(r(6))))
-            Finally
-                MainOptions.FullVersion = False
-            End Try
+            Dim Figures As New List(Of String), Ticks As New List(Of String), GridShown As Boolean, RowColour As Drawing.Color, GreenInChart As Boolean
+            OpenEvaluation(Watcher, Main.btnComparison, Sub(f)
+                                                            GridShown = f.dgvComparison.Visible
+                                                            Figures = VehCompData.Select(Function(v) v.VehName & " " & v.FuelConsAvg.ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & v.Costs.Sum()).ToList()
+                                                            Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
+                                                            ' A double-click on the Polo's row picks its colour.
+                                                            Watcher.OnCommonDialog(Sub(d)
+                                                                                               f.cdlEvaluation.Color = Drawing.Color.Green
+                                                                                               d.DialogResult = DialogResult.OK
+                                                                                           End Sub)
+                                                            f.dgvComparison.ClearSelection()
+                                                            f.dgvComparison.Rows(1).Selected = True
+                                                            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dgvComparison, {EventArgs.Empty})
+                                                            RowColour = f.dgvComparison.Item(1, 1).Style.BackColor
+                                                            ' The handler itself redraws the chart (no later repaint is awaited): the Polo's column shows the new colour on the screen.
+                                                            Dim Box As Drawing.Rectangle = f.picEvaluation.RectangleToScreen(f.picEvaluation.ClientRectangle)
+                                                            Using Shot As New Drawing.Bitmap(Box.Width, Box.Height), g As Drawing.Graphics = Drawing.Graphics.FromImage(Shot)
+                                                                g.CopyFromScreen(Box.Location, Drawing.Point.Empty, Box.Size)
+                                                                GreenInChart = Enumerable.Range(0, Box.Width * Box.Height).Any(Function(i) Shot.GetPixel(i Mod Box.Width, i \ Box.Width).ToArgb() = Drawing.Color.Green.ToArgb())
+                                                            End Using
+                                                            f.btnCompSelect.PerformClick()
+                                                            Ticks.Add(String.Join(",", f.dgvComparison.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
+                                                        End Sub)
+            Assert.Equal(Drawing.Color.Green, RowColour)
+            Assert.True(GreenInChart)
+            Assert.Equal(Drawing.Color.Green, MainOptions.Color_Column_Comparison(1))
+            Assert.True(GridShown)
+            ' Averages of the fills: Golf (6 + 7.5) / 2, Polo (7 + 6) / 2; costs 200 + 300 and 161.
+            Assert.Equal({"Golf 6.75 500", "Polo 6.50 161"}, Figures)
+            Assert.Equal({"True,True", "False,False"}, Ticks)
+            ' Closing writes the choice back to the vehicle list.
+            Assert.All(TableVehicles.Rows.Cast(Of DataRow), Sub(r) Assert.False(CBool(r(6))))
             Main.Close()
         End Using
     End Sub
@@ -183,29 +181,25 @@ Public Class EvaluationTests
             AddEntry(Main, "Golf", "Fuel", #2/20/2024#, 9500, 40, 64)
             Main.dtpDate.Value = #3/15/2024#
             MainOptions.FullVersion = True
-            Try
-                Dim Fills As New List(Of Integer), Titles As New List(Of String)
-                Watcher.OnDialog(Of frmMiscStartEndDate)(Sub(d)
-                                                             d.dtpStartDate.Value = #3/10/2024#
-                                                             d.dtpEndDate.Value = #3/31/2024#
-                                                             d.btnOK.PerformClick()
-                                                         End Sub)
-                OpenEvaluation(Watcher, Main.btnFuelConsumption, Sub(f)
-                                                                     Fills.Add(Consumption(f).Rows.Count)
-                                                                     f.cmbPeriod.SelectedIndex = 2
-                                                                     Fills.Add(Consumption(f).Rows.Count)
-                                                                     Titles.Add(f.Text)
-                                                                     f.cmbPeriod.SelectedIndex = 3
-                                                                     Fills.Add(Consumption(f).Rows.Count)
-                                                                     Titles.Add(f.Text)
-                                                                 End Sub)
-                ' The month holds 3 of the Golf's fills, all data 4, the user's 10 to 31 March 2.
-                Assert.Equal({3, 4, 2}, Fills)
-                Assert.EndsWith("(" & CStr(#2/20/2024#) & " - " & CStr(#3/25/2024#) & ")", Titles(0))
-                Assert.EndsWith("(" & CStr(#3/10/2024#) & " - " & CStr(#3/31/2024#) & ")", Titles(1))
-            Finally
-                MainOptions.FullVersion = False
-            End Try
+            Dim Fills As New List(Of Integer), Titles As New List(Of String)
+            Watcher.OnDialog(Of frmMiscStartEndDate)(Sub(d)
+                                                         d.dtpStartDate.Value = #3/10/2024#
+                                                         d.dtpEndDate.Value = #3/31/2024#
+                                                         d.btnOK.PerformClick()
+                                                     End Sub)
+            OpenEvaluation(Watcher, Main.btnFuelConsumption, Sub(f)
+                                                                 Fills.Add(Consumption(f).Rows.Count)
+                                                                 f.cmbPeriod.SelectedIndex = 2
+                                                                 Fills.Add(Consumption(f).Rows.Count)
+                                                                 Titles.Add(f.Text)
+                                                                 f.cmbPeriod.SelectedIndex = 3
+                                                                 Fills.Add(Consumption(f).Rows.Count)
+                                                                 Titles.Add(f.Text)
+                                                             End Sub)
+            ' The month holds 3 of the Golf's fills, all data 4, the user's 10 to 31 March 2.
+            Assert.Equal({3, 4, 2}, Fills)
+            Assert.EndsWith("(" & CStr(#2/20/2024#) & " - " & CStr(#3/25/2024#) & ")", Titles(0))
+            Assert.EndsWith("(" & CStr(#3/10/2024#) & " - " & CStr(#3/31/2024#) & ")", Titles(1))
             Main.Close()
         End Using
     End Sub
