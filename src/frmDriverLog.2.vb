@@ -23,6 +23,7 @@ Partial Public Class frmDriverLog
         Else
             MainOptions.DriverLogNoWarningCount = MainOptions.DriverLogNoWarningCount + 1
         End If
+        FormDriverLogWarning.Dispose()
 
         'Sprache einstellen
         Set_Language_frmDriverLog()
