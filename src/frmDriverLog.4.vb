@@ -63,7 +63,7 @@ Partial Public Class frmDriverLog
                 If dgvDLTable.Rows.Count > 0 Then
                     If dgvDLTable.SelectedRows.Count > 0 Then
                         For I = 0 To dgvDLTable.SelectedRows.Count - 1
-                            dgvDLTable.Rows(I).Selected = False
+                            dgvDLTable.SelectedRows(0).Selected = False
                         Next
                     End If
 
@@ -342,7 +342,7 @@ Partial Public Class frmDriverLog
                     If dgvDLTable.Rows.Count > 0 Then
                         If dgvDLTable.SelectedRows.Count > 0 Then
                             For I = 0 To dgvDLTable.SelectedRows.Count - 1
-                                dgvDLTable.Rows(I).Selected = False
+                                dgvDLTable.SelectedRows(0).Selected = False
                             Next
                         End If
 
