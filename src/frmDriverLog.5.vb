@@ -324,6 +324,8 @@ Partial Public Class frmDriverLog
                 ErrorOut = True
             End If
 
+            frmDLPrint.Dispose()
+
             If ErrorOut = True Then
                 Select Case MainOptions.Language
                     Case "Deutsch"
@@ -378,6 +380,8 @@ Partial Public Class frmDriverLog
         Else
             ErrorOut = True
         End If
+
+        frmDLPrint.Dispose()
 
         If ErrorOut = True Then
             Select Case MainOptions.Language
