@@ -126,6 +126,11 @@ Partial Public Class frmDriverLog
         Dim SaveText As String = Erm_FzgName(MainOptions.DefVehID)
         ' This gives ten tooltips, indexes 0 to 9, one per button below. A new set is made on
         ' every call, and btnOptions_Click calls this again after the options dialog.
+        If ttpButtons IsNot Nothing Then
+            For Each ttp As ToolTip In ttpButtons
+                If ttp IsNot Nothing Then ttp.Dispose()
+            Next
+        End If
         ReDim ttpButtons(9)
         For I As Integer = 0 To UBound(ttpButtons)
             ttpButtons(I) = New ToolTip
