@@ -401,8 +401,8 @@ Public Class frmDriverLogChangeItem
             If txtPeopleVis.Text <> "" Then Bemerkung_Speichern(txtPeopleVis.Text, TableDriverLog.TableName & "_PeopleVisited")
         End If
 
-        Me.StartDate = dtpDLStart.Value
-        Me.EndDate = dtpDLEnd.Value
+        Me.StartDate = dtpDLStart.Value.Date + dtpDLTimeStart.Value.TimeOfDay
+        Me.EndDate = dtpDLEnd.Value.Date + dtpDLTimeEnd.Value.TimeOfDay
         ' The text is converted implicitly to Integer. Validation above has already made sure that
         ' neither field is empty.
         Me.StartKm = txtMileageStart.Text
@@ -411,6 +411,7 @@ Public Class frmDriverLogChangeItem
         Me.Destination = txtDLTo.Text
         Me.Purpose = txtPurpose.Text
         Me.PeopleVisited = txtPeopleVis.Text
+        Me.Type = cmbDLType.SelectedIndex
         Me.SaveChanges = True
         Me.Close()
     End Sub
