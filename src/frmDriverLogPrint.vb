@@ -604,6 +604,15 @@ Public Class frmDriverLogPrint
             Seitenzähler = Seitenzähler + 1
             e.HasMorePages = True
         End If
+        fntText.Dispose()
+        fntNormal.Dispose()
+        fntBold.Dispose()
+        fntFooterTitle.Dispose()
+        fntTitle.Dispose()
+        drwNormal.Dispose()
+        drwGray.Dispose()
+        penBlack.Dispose()
+        stftRechtsbündig.Dispose()
     End Sub
     ''' <summary>
     ''' Builds a table of only the ticked columns and writes it as CSV. Columns are picked only when
