@@ -221,6 +221,7 @@ Partial Public Class frmEvaluation
 
         ' Capture Screenshot from screen
         g.CopyFromScreen(SourceRect.X, SourceRect.Y, 0, 0, SourceRect.Size, CopyPixelOperation.SourceCopy)
+        g.Dispose()
 
         ' Set Default Path for sfd
         Try
@@ -247,11 +248,12 @@ Partial Public Class frmEvaluation
             If sfdEvaluation.FileName.Length > 4 Then
 
                 ' Check which file type to save
-                diag_FileType = Mid(sfdEvaluation.FileName, sfdEvaluation.FileName.Length - 2, 3)
+                diag_FileType = System.IO.Path.GetExtension(sfdEvaluation.FileName).TrimStart("."c)
 
                 ' Save Bitamp with selected fyletype
                 Select Case diag_FileType.ToLower
-                    Case "jpg" : bitmap.Save(sfdEvaluation.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Case "jpg", "jpeg" : bitmap.Save(sfdEvaluation.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Case "tif", "tiff" : bitmap.Save(sfdEvaluation.FileName, System.Drawing.Imaging.ImageFormat.Tiff)
                     Case "bmp" : bitmap.Save(sfdEvaluation.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
                     Case "gif" : bitmap.Save(sfdEvaluation.FileName, System.Drawing.Imaging.ImageFormat.Gif)
                     Case "png" : bitmap.Save(sfdEvaluation.FileName, System.Drawing.Imaging.ImageFormat.Png)
@@ -264,6 +266,8 @@ Partial Public Class frmEvaluation
             End If
 
         End If
+
+        bitmap.Dispose()
 
     End Sub
 
