@@ -203,6 +203,7 @@ Partial Public Class frmEvaluation
             Case "Comparison"
                 PrintChart_Comparison(e.Graphics, OutputRecPrint, TableCompVeh)
         End Select
+        Brush_Background.Dispose() : Brush_Write.Dispose() : Font_Def.Dispose() : Pen.Dispose()
 
     End Sub
 
