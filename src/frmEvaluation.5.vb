@@ -446,6 +446,14 @@ Partial Public Class frmEvaluation
                 Diagramm_Fuel.DrawString(MainOptions.DefCurr.Name & "/" & Translate_Unit_Idx_To_Name(MainOptions.UnitFuelAmount, "FuelAmount"), Font_Distance, Brush_Text, 171, 80)
             End If
         End If
+        Diagramm_Fuel.Dispose()
+        Font_Distance_Titel.Dispose()
+        Font_Distance.Dispose()
+        Font_Distance_Bold.Dispose()
+        Brush_Text.Dispose()
+        Brush_Column.Dispose()
+        Pen_Black.Dispose()
+        Pen_Grid.Dispose()
     End Sub
 
 #End Region
