@@ -181,7 +181,7 @@ Partial Public Class frmEvaluation
                                         If IsNumeric(Hex(RGB(Y))) Then
                                             Color_Code &= Format(Hex(RGB(Y)), "00")
                                         Else
-                                            Color_Code &= Hex(RGB(Y))
+                                            Color_Code &= Hex(RGB(Y)).PadLeft(2, "0"c)
                                         End If
                                     Next
 
@@ -192,6 +192,8 @@ Partial Public Class frmEvaluation
                                         g.FillPath(RF_Farbe, SeitenTop_Pfad)
                                     End If
 
+                                    RF_Farbe.Dispose()
+                                    SeitenTop_Pfad.Dispose()
                                     g.FillPie(Brush, 10, 35, 70, 18.116F, Startwinkel, Endwinkel - Startwinkel)
                                     g.DrawPie(P_Schwarz, 10, 35, 70, 18.116F, Startwinkel, Endwinkel - Startwinkel)
                                     Anfangswinkel = End_Y
@@ -332,6 +334,7 @@ Partial Public Class frmEvaluation
                                     Case Else
                                         g.DrawString("...und weitere...", Font_Normal, Brush_Black, Start_Point, Y0_Pos)
                                 End Select
+                                Exit For
                             End If
 
                             Y0_Pos += g.MeasureString("X", Font_Normal).Height * 2
@@ -360,5 +363,12 @@ Partial Public Class frmEvaluation
                 End If
             End If
         End If
+        P_Schwarz.Dispose()
+        P_Helles_Rot.Dispose()
+        Font_Bold.Dispose()
+        Font_Normal.Dispose()
+        Brush_Black.Dispose()
+        Brush.Dispose()
+        g.Dispose()
     End Sub
 End Class
