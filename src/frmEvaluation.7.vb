@@ -240,6 +240,13 @@ Partial Public Class frmEvaluation
                 Next Line
             End If
         End If
+
+        g.Dispose()
+        BrushColumn.Dispose()
+        BrushText.Dispose()
+        FontCaption.Dispose()
+        FontText.Dispose()
+        PenFrame.Dispose()
     End Sub
 
 #End Region
