@@ -343,7 +343,7 @@ NextGesamtkosten2:
                                                                 If zz <= UBound(MainOptions.Color_Column_Overview) Then
                                                                     BrushFill.Color = MainOptions.Color_Column_Overview(zz)
                                                                 Else
-                                                                    BrushFill.Color = MainOptions.Color_Column_Overview(zz Mod UBound(MainOptions.Color_Column_Overview))
+                                                                    BrushFill.Color = MainOptions.Color_Column_Overview(zz Mod MainOptions.Color_Column_Overview.Length)
                                                                 End If
                                                                 GoTo FarbeGefunden
                                                             End If
@@ -441,11 +441,11 @@ FarbeGefunden:
                                         Zahl += 1
                                     End If
                                     ' Legend rows are 6 units apart, starting at y 48. After seven
-                                    ' rows y reaches 90, the ellipsis line is written there, and
-                                    ' the legend stops.
+                                    ' rows y reaches 90; if rows are left, the ellipsis line is
+                                    ' written there, and the legend stops.
                                     CoordY = CoordY + 2 * 3
                                     CoordX = 108
-                                    If CoordY >= 90 Then
+                                    If CoordY >= 90 And xx < ColorTable.Rows.Count - 1 Then
                                         ' zu viele Zeilen
                                         Select Case MainOptions.Language
                                             Case "Deutsch"
@@ -465,6 +465,14 @@ FarbeGefunden:
                 End If
             End If
         End If
+
+        G.Dispose()
+        Pen.Dispose()
+        BrushFill.Dispose()
+        BrushText.Dispose()
+        Schriftart.Dispose()
+        SchriftartF.Dispose()
+        SchriftartB.Dispose()
 
     End Sub
 

@@ -1256,7 +1256,7 @@ Module mdlPrintFunctions
                                                                 If Counter <= UBound(MainOptions.Color_Column_Overview) Then
                                                                     brush_column.Color = MainOptions.Color_Column_Overview(Counter)
                                                                 Else
-                                                                    brush_column.Color = MainOptions.Color_Column_Overview(Counter Mod UBound(MainOptions.Color_Column_Overview))
+                                                                    brush_column.Color = MainOptions.Color_Column_Overview(Counter Mod MainOptions.Color_Column_Overview.Length)
                                                                 End If
                                                                 Exit For
                                                             End If
@@ -1354,9 +1354,9 @@ Module mdlPrintFunctions
                                     TextPosY = CSng(TextPosY + (Rect_Frame.Height * 0.05))
                                     TextPosX = CSng(Rect_Frame.Left + (Rect_Frame.Width * 0.71))
                                     ' Rows are 0.05 of the height apart, starting at 0.48. Once
-                                    ' the next position passes 0.9, a continuation line is written
-                                    ' there and the table ends.
-                                    If TextPosY > CSng(Rect_Frame.Top + (Rect_Frame.Height * 0.9)) Then
+                                    ' the next position passes 0.9 and rows are left, a continuation
+                                    ' line is written there and the table ends.
+                                    If TextPosY > CSng(Rect_Frame.Top + (Rect_Frame.Height * 0.9)) And i < CompTableColor.Rows.Count - 1 Then
                                         Select Case MainOptions.Language
                                             Case "Deutsch"
                                                 Graphic.DrawString("...und weitere...", font_standard_small, brush_text, TextPosX, TextPosY)
