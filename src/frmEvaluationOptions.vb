@@ -1067,6 +1067,13 @@ Public Class frmEvaluationOptions
             ColumnIdx = ColumnIdx + 1
         Next
 
+        ' *** release graphic devices ***
+        TempGraph.Dispose()
+        TempPen.Dispose()
+        TempFont.Dispose()
+        TempFontBold.Dispose()
+        TempBrush.Dispose()
+        TempBrushGray.Dispose()
 
     End Sub
 
@@ -1077,15 +1084,16 @@ Public Class frmEvaluationOptions
     Private Sub Set_Version_frmEvaluationOptions()
         ' *** Check version and set options ***
         If MainOptions.FullVersion Then             'full version
-            ' The full version enables every comparison and print control. Controls disabled in
+            ' The full version enables every comparison and print control, except that the
+            ' comparison grid and its button follow the category checkbox. Controls disabled in
             ' the demo version keep the values Load put into them, so those options pass through
             ' unchanged.
             lblBackgrComp.Enabled = True
             picBackgrComp.Enabled = True
             btnBackgrComp.Enabled = True
             chkShowCategComp.Enabled = True
-            dgvColorComparison.Enabled = True
-            btnColComparison.Enabled = True
+            dgvColorComparison.Enabled = chkShowCategComp.Checked
+            btnColComparison.Enabled = chkShowCategComp.Checked
             chk3DComp.Enabled = True
             chkShowMinMaxComp.Enabled = True
             chkShowValuesComp.Enabled = True
