@@ -170,13 +170,13 @@ Public Class frmImport
                         ' an unused line and the number of the cost file. A line "#" ends the
                         ' list.
                         Dim NewFile As System.IO.FileStream = New System.IO.FileStream(fbdImport.SelectedPath & "\Preferences\Fahrzeuge.km", System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                        Dim objReader As New System.IO.StreamReader(NewFile)
+                        Using objReader As New System.IO.StreamReader(NewFile)
 
                         Do
                             sFile = objReader.ReadLine
 
                             ' A list starting with "#" imports no vehicle and shows no message.
-                            If sFile = "#" Then
+                            If sFile = "#" OrElse sFile Is Nothing Then
                                 Exit Do
                             Else
                                 'Neuannahme eines Fz insert
@@ -233,6 +233,7 @@ Public Class frmImport
                             End If
                         Loop
                         objReader.Close()
+                        End Using
 
                         ' No message when no vehicle was read.
                         If IsNothing(ImpVeh) = False Then
@@ -494,7 +495,7 @@ Public Class frmImport
                 Else
                     Try
                         Dim NewFile As System.IO.FileStream = New System.IO.FileStream(ImportPath & "\Costs\" & sCFile, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                        Dim objReader As New System.IO.StreamReader(NewFile)
+                        Using objReader As New System.IO.StreamReader(NewFile)
 
                         ' A fresh table per file with the same ten columns as TableExpImp, so rows
                         ' copy column by column.
@@ -593,7 +594,7 @@ Public Class frmImport
                                     sFuel = objReader.ReadLine
                                     ' Further note lines are joined with "<br/>", e.g. "Oil" and
                                     ' "Filter" give "Oil<br/>Filter".
-                                    Do While sFuel <> "#"
+                                    Do While sFuel <> "#" AndAlso sFuel IsNot Nothing
                                         curRow(7) = curRow(7) & "<br/>" & sFuel
                                         sFuel = objReader.ReadLine
                                     Loop
@@ -615,6 +616,7 @@ Public Class frmImport
                         Loop
 
                         objReader.Close()
+                        End Using
 
                         'Temporäre Datentabelle der alten Kosten in vorhandene Kostendaten einfügen
                         If OldFile.Rows.Count > 0 And TableExpImp.Rows.Count > 0 Then
