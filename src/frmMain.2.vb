@@ -140,7 +140,7 @@ Partial Public Class frmMain
         Write_CarryOverExp(MainOptions.DefVehID)
         Write_DriverLog(MainOptions.DefVehID)
         If Not IsNothing(TableVehicles) Then
-            If TableVehicles.Rows.Count >= cmbVehicle.SelectedIndex Then
+            If cmbVehicle.SelectedIndex > -1 And TableVehicles.Rows.Count > cmbVehicle.SelectedIndex Then
                 MainOptions.DefVehID = TableVehicles.Rows(cmbVehicle.SelectedIndex).Item(0)
             End If
         End If
