@@ -63,6 +63,7 @@ Partial Public Class frmDriverLog
         Write_DriverLog(MainOptions.DefVehID)
         frmOpt.tabOptions.SelectedTab = frmOpt.tabOptions.TabPages("tabDriverLog")
         frmOpt.ShowDialog()
+        frmOpt.Dispose()
         ' Remember the name of the column headers to recover them after reload of the car data:
         ColCaption(0) = TableDriverLog.Columns(8).Caption()
         ColCaption(1) = TableDriverLog.Columns(9).Caption()

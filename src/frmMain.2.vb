@@ -170,6 +170,7 @@ Partial Public Class frmMain
         Write_DriverLog(MainOptions.DefVehID)
         frmOptions.tabOptions.SelectedTab = frmOptions.tabOptions.TabPages.Item("tabVehicles")
         frmOptions.ShowDialog()
+        frmOptions.Dispose()
         Read_COData(TableExpenses, MainOptions.DefVehID)
         Read_CarryOverExp(MainOptions.DefVehID)
         Read_DriverLog(MainOptions.DefVehID)

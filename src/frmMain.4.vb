@@ -114,6 +114,7 @@ Partial Public Class frmMain
         ' raised by that restore takes the False branch for the user defined period.
         FormLoadFinished = False
         FrmOpt.ShowDialog()
+        FrmOpt.Dispose()
         'save column caption
         str2(0) = TableDriverLog.Columns(8).Caption
         str2(1) = TableDriverLog.Columns(9).Caption
@@ -192,6 +193,7 @@ Partial Public Class frmMain
                     MsgBox("Bitte wӓhlen Sie ein Fahrzeug aus!", MsgBoxStyle.OkOnly, MsgTitle)
             End Select
         End If
+        DLog.Dispose()
     End Sub
 
     Private Sub btnCalculator_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCalculator.Click
@@ -260,7 +262,12 @@ Partial Public Class frmMain
     Private Sub SetLanguage_frmMain()
         Dim i As Integer = 0
         ' Gives 17 tooltips, indexes 0 to 16, one per toolbar button below. Each call replaces the
-        ' whole array with new ToolTip objects.
+        ' whole array with new ToolTip objects; the previous ones are disposed first.
+        If Not IsNothing(ttpButtons) Then
+            For i = 0 To UBound(ttpButtons)
+                If Not IsNothing(ttpButtons(i)) Then ttpButtons(i).Dispose()
+            Next
+        End If
         ReDim ttpButtons(16)
         For i = 0 To UBound(ttpButtons)
             ttpButtons(i) = New System.Windows.Forms.ToolTip
