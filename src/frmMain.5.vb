@@ -12,13 +12,13 @@ Partial Public Class frmMain
         Dim SelIdx As Integer = -1
 
         If GridView.Rows.Count > 0 Then
-            RowHeight = e.Y - GridView.ColumnHeadersHeight
+            RowHeight = e.Y
             RowHeaderY = GridView.ColumnHeadersHeight
 
-            ' Adds the heights of rows 0 through the first displayed row to the click offset. For
-            ' example, with a 20-pixel header, 22-pixel rows, no scrolling and a click at Y 50: 30
-            ' + 22 = 52, which falls in row 1's band of 42 to 64.
-            For i = 0 To GridView.FirstDisplayedScrollingRowIndex
+            ' Adds the heights of the rows scrolled out above the first displayed row to the click
+            ' position. For example, with a 20-pixel header, 22-pixel rows, no scrolling and a
+            ' click at Y 50: 50 + 0 = 50, which falls in row 1's band of 42 to 64.
+            For i = 0 To GridView.FirstDisplayedScrollingRowIndex - 1
                 RowHeight += GridView.Rows(i).Height
             Next
 
@@ -56,7 +56,7 @@ Partial Public Class frmMain
 
             ' Fuel rows, under either label, never get the carry-over menu. It is also withheld
             ' while CarryOverFixCosts is off.
-            If ((MainOptions.CarryOverFixCosts) And (GridView.Item(0, SelIdx).Value <> "Tanken") And (GridView.Item(0, SelIdx).Value <> "Fuel")) Then
+            If ((SelIdx > -1) AndAlso (MainOptions.CarryOverFixCosts) AndAlso (GridView.Item(0, SelIdx).Value <> "Tanken") AndAlso (GridView.Item(0, SelIdx).Value <> "Fuel")) Then
                 dgvMain.ContextMenuStrip = cmnCarryOver
             Else
                 dgvMain.ContextMenuStrip = Nothing
@@ -218,6 +218,7 @@ Partial Public Class frmMain
                 End If
             End If
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub OpenEvaluationWindow(ByVal ChartType As String)
@@ -229,6 +230,7 @@ Partial Public Class frmMain
         frm.EndDate = EndDate
         frm.ChartType = ChartType
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub Set_FullVersion_Main()
