@@ -485,6 +485,7 @@ Public Class frmMainPrint
                             Summe += TablePrintViewCategSum.Rows(s)(1)
                         Else
                             Summe = -1  'kein Summendrucken bei Fehler
+                            Exit For
                         End If
                     Next
 
