@@ -313,13 +313,6 @@ Partial Public Class frmOptions
 
                         For VehID As Integer = 0 To UBound(RemoveVehIDs)
 
-                            'Standardfahrzeug ändern falls es gelöscht wird
-                            If RemoveVehIDs(VehID) = TempOptions.DefVehID Then
-                                If TempTableVehicles.Rows.Count > 0 Then
-                                    TempOptions.DefVehID = CInt(TempTableVehicles.Rows(0).Item(0))
-                                End If
-                            End If
-
                             'Fahrzeug löschen
                             If TempTableVehicles.Rows.Count > 0 Then
                                 ' Exit For right after RemoveAt is required. The loop bound was
@@ -332,6 +325,15 @@ Partial Public Class frmOptions
                                         Exit For
                                     End If
                                 Next
+                            End If
+                        Next
+
+                        'Standardfahrzeug ändern falls es gelöscht wird
+                        For VehID As Integer = 0 To UBound(RemoveVehIDs)
+                            If RemoveVehIDs(VehID) = TempOptions.DefVehID Then
+                                If TempTableVehicles.Rows.Count > 0 Then
+                                    TempOptions.DefVehID = CInt(TempTableVehicles.Rows(0).Item(0))
+                                End If
                             End If
                         Next
 
@@ -379,9 +381,6 @@ Partial Public Class frmOptions
                 Else
                     NewID = 0
                 End If
-
-                ' The vehicle being added becomes the default vehicle.
-                TempOptions.DefVehID = NewID
 
                 ' NewRow is not part of the table until Rows.Add below, so each validation Exit
                 ' Sub simply discards it.
@@ -438,6 +437,9 @@ Partial Public Class frmOptions
 
                 ' Column 6 is always True for rows added here.
                 TempTabRow.Item(6) = True
+
+                ' The vehicle being added becomes the default vehicle.
+                TempOptions.DefVehID = NewID
 
                 TempTableVehicles.Rows.Add(TempTabRow)
 

@@ -184,6 +184,31 @@ Public Class OptionsTests
             Assert.Equal("Golf GTI", TableVehicles.Rows(0)(1))
             Assert.Equal(6000, CInt(TableVehicles.Rows(0)(2)))
             Assert.False(File.Exists(Home & "Costs/1_exp.csv"))
+
+            ' With "Up" added and Golf GTI, the first row, chosen again, a refused addition and
+            ' Golf GTI's removal leave "Up" as the default vehicle.
+            InOptions(Watcher, Main, Sub(f)
+                                         f.tabOptions.SelectedTab = f.tabVehicles
+                                         f.txtNewVehName.Text = "Up"
+                                         f.txtNewVehMil.Text = "100"
+                                         f.btnNewVehAdd.PerformClick()
+                                         f.btnOK.PerformClick()
+                                     End Sub)
+            Main.cmbVehicle.SelectedIndex = 0
+            InOptions(Watcher, Main, Sub(f)
+                                         f.tabOptions.SelectedTab = f.tabVehicles
+                                         f.txtNewVehName.Text = "Van"
+                                         f.txtNewVehMil.Text = "100"
+                                         f.chkNewVehService.Checked = True
+                                         f.btnNewVehAdd.PerformClick()
+                                         f.dgvVehicles.ClearSelection()
+                                         f.dgvVehicles.Rows(0).Selected = True
+                                         f.btnVehRemove.PerformClick()
+                                         f.btnOK.PerformClick()
+                                     End Sub)
+            Assert.Contains("Please enter a service interval for the new vehicle!", Watcher.Messages)
+            Assert.Equal("Up", TableVehicles.Rows(0)(1))
+            Assert.Equal(CInt(TableVehicles.Rows(0)(0)), MainOptions.DefVehID)
             Main.Close()
         End Using
     End Sub
