@@ -36,6 +36,8 @@ Partial Public Class frmOptions
             End If
         End If
 
+        FormChangeName.Dispose()
+
     End Sub
     ''' <summary>
     ''' resets the categories in the driver's log options to default names
@@ -588,7 +590,8 @@ Partial Public Class frmOptions
                                 Or TempTableVehicles.Rows(iVeh)(2) <> mdlDataInOut.TableVehicles.Rows(iVeh)(2) _
                                 Or TempTableVehicles.Rows(iVeh)(3) <> mdlDataInOut.TableVehicles.Rows(iVeh)(3) _
                                 Or TempTableVehicles.Rows(iVeh)(4) <> mdlDataInOut.TableVehicles.Rows(iVeh)(4) _
-                                Or TempTableVehicles.Rows(iVeh)(5) <> mdlDataInOut.TableVehicles.Rows(iVeh)(5) Then
+                                Or TempTableVehicles.Rows(iVeh)(5) <> mdlDataInOut.TableVehicles.Rows(iVeh)(5) _
+                                Or TempTableVehicles.Rows(iVeh)(6) <> mdlDataInOut.TableVehicles.Rows(iVeh)(6) Then
                                 'something had been changed in vehicles table
                                 'changes had been done
                                 IsChange = True
