@@ -520,7 +520,7 @@ Partial Class frmOptions
         'lnkExchange
         '
         Me.lnkExchange.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lnkExchange.Location = New System.Drawing.Point(133, 199)
+        Me.lnkExchange.Location = New System.Drawing.Point(133, 176)
         Me.lnkExchange.Name = "lnkExchange"
         Me.lnkExchange.Size = New System.Drawing.Size(417, 17)
         Me.lnkExchange.TabIndex = 11
