@@ -737,7 +737,7 @@ Module mdlDataInOut
         Else
             If File.Exists(HomePfad & "\Preferences\Fahrzeuge.km") Then
                 Dim List As FileStream
-                Dim sr As StreamReader
+                Dim sr As StreamReader = Nothing
                 Try
                     List = New FileStream(HomePfad & "\Preferences\Fahrzeuge.km", FileMode.Open, FileAccess.Read)
                     sr = New StreamReader(List)
@@ -776,6 +776,7 @@ Module mdlDataInOut
                     ' Rows added before the failure stay in TableVehicles; only the default
                     ' vehicle is cleared.
                     MainOptions.DefVehID = -1
+                    If Not IsNothing(sr) Then sr.Close()
 
                 End Try
 
@@ -1041,10 +1042,11 @@ Module mdlDataInOut
         ' Columns 0 to 7 are named by language. Columns 8 and 9 take their names from the header
         ' of the existing file. The known German and English names are switched to the current
         ' language, and any other name is kept as it is.
+        Dim sr As StreamReader = Nothing
         Try
 
             Dim List As New FileStream(PfadFahrerLog, FileMode.Open, FileAccess.Read)
-            Dim sr As StreamReader = New StreamReader(List)
+            sr = New StreamReader(List)
 
             TempText = sr.ReadLine  ' First line
             Zwischenspeicher = Split(TempText, ";")
@@ -1102,6 +1104,8 @@ Module mdlDataInOut
 
             End Select
 
+        Finally
+            If Not IsNothing(sr) Then sr.Close()
         End Try
 
         ' Rows load only if the file header has as many fields as the columns built above. With
@@ -1211,6 +1215,7 @@ Module mdlDataInOut
             Catch ex As Exception
 
                 MsgBox(ex.Message)
+                sr.Close()
 
             End Try
 
@@ -1275,13 +1280,13 @@ Module mdlDataInOut
 
                                 ' Line breaks inside a value are stored as "<br>" so that each row
                                 ' stays on one line of the file.
-                                sline = sline & Replace(CStr(ExportTable.Rows(i).Item(ii)), vbNewLine, "<br>") & ";"
+                                sline = sline & Replace(If(IsDBNull(ExportTable.Rows(i).Item(ii)), "", CStr(ExportTable.Rows(i).Item(ii))), vbNewLine, "<br>") & ";"
 
                             Next
 
                         End If
 
-                        sline = sline & CStr(ExportTable.Rows(i).Item(ExportTable.Columns.Count - 1))
+                        sline = sline & Replace(If(IsDBNull(ExportTable.Rows(i).Item(ExportTable.Columns.Count - 1)), "", CStr(ExportTable.Rows(i).Item(ExportTable.Columns.Count - 1))), vbNewLine, "<br>")
                         sw.WriteLine(sline)
 
                     Next
@@ -1364,10 +1369,12 @@ Module mdlDataInOut
         Dim i As Integer = 0
         Dim ZeileDatatable As DataRow = Nothing
 
+        Dim sr As StreamReader = Nothing
+
         Try
 
             Dim stream As New FileStream(Path, FileMode.Open, FileAccess.Read)
-            Dim sr As New StreamReader(stream)
+            sr = New StreamReader(stream)
 
             TempText = sr.ReadLine
             Zwischenspeicher = Split(TempText, ";")
@@ -1423,6 +1430,9 @@ Module mdlDataInOut
 
             ImportTable = Nothing
             MessageBox.Show(ex.Message)
+
+        Finally
+            If Not IsNothing(sr) Then sr.Close()
 
         End Try
 

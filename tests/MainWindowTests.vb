@@ -275,6 +275,11 @@ Public Class MainWindowTests
         WriteVehicles("0;Golf;56000;False;0;0;True", "1;Polo;20000;False;0;0;True")
         WriteCategories("Fuel", "Parking")
         WriteCosts(1, Cost("Parking", #3/5/2024#, 0, 0, False, "Market", 2))
+        ' Polo's log holds a trip stored without its last field, before a whole one.
+        Directory.CreateDirectory(HomePfad & "DriverLog")
+        File.WriteAllLines(HomePfad & "DriverLog/1_driver_log.csv", {"Start;End;Start location;km-Start;Destination;km-End;km-Driven;Type;Purpose;People visited",
+            "1/5/2024 | 08:00;1/5/2024 | 09:00;Home;20000;Office;20042;42;business;Meeting",
+            "1/6/2024 | 08:00;1/6/2024 | 09:00;Office;20042;Home;20084;42;business;Meeting;Smith"})
         Using Watcher As New DialogWatcher, Main As frmMain = StartMain()
             Main.cmbVehicle.SelectedIndex = 0
             Main.dtpDate.Value = #3/10/2024#
@@ -291,6 +296,7 @@ Public Class MainWindowTests
 
             Main.cmbVehicle.SelectedIndex = 0
             Assert.Equal({"Fuel"}, Column(Main, 0))
+            Assert.Equal(3, File.ReadAllLines(HomePfad & "DriverLog/1_driver_log.csv").Length)
             Main.Close()
         End Using
     End Sub
