@@ -165,7 +165,7 @@ Module mdlDataInOut
     Public PriceFullVersion As Single = 4.79
 
     ' Factor to convert miles into kilometres 
-    Public FactorMilesKm As Single = 0.621371
+    Public FactorMilesKm As Single = 1.609344
 
     ' Number of trips until the warning message is displayed
     Public DriverLogNoWarningCountLimit As Integer = 5

@@ -1164,12 +1164,13 @@ Partial Module mdlMiscFunctions
             Position = 1
             Zusatzzeilen = 0
             Wort = ""
+            LastSpacePos = 0
 
             While Position <> Len(Daten(SpaltenNummer)) + 1
 
                 'Position der letzten Leerstelle bzw. des letzten Bindestrichs merken
                 If Mid(Daten(SpaltenNummer), Position, 1) = " " Or Mid(Daten(SpaltenNummer), Position, 1) = "-" Then
-                    LastSpacePos = Position
+                    LastSpacePos = Len(Wort) + 1
                 End If
 
                 If Wort = "" Then
@@ -1284,7 +1285,7 @@ Partial Module mdlMiscFunctions
                     'Nach spätestens jedem Wort in Daten(SpaltenNummer) eine neue Spalte ermitteln
                     If Mid(Daten(SpaltenNummer), Position, 1) = " " Or Mid(Daten(SpaltenNummer), Position, 1) = "-" Then
                         'Wenn in der Spalte "leerstellen" vorkommen, die Position der Leerstelle ermitteln
-                        LastSpacePos = Position
+                        LastSpacePos = Len(Druckzeile) + 1
                     End If
 
                     If Druckzeile = "" Then
@@ -1330,6 +1331,10 @@ Partial Module mdlMiscFunctions
 
         ' Advances by the computed row height, not by the number of lines actually drawn.
         Y_Start = Y_Start + ZeilenHoehe
+
+        ShadeBrush.Dispose()
+        TextBrush.Dispose()
+        BorderPen.Dispose()
 
     End Sub
 
@@ -2383,7 +2388,7 @@ Partial Module mdlMiscFunctions
                                                     'The example calculation is as: FuelConsumption = FuelAmount / Distance
                                                     DistKm_H = 1 'km
                                                 Else
-                                                    DistKm_H = CSng(1.0 / FactorMilesKm) 'mi
+                                                    DistKm_H = FactorMilesKm 'mi
                                                 End If
                                                 Faktor_FC_H = CSng(1.0 / Factor_FuelAmount("l"))
                                                 ' Cases 0 to 3 give fuel per 100 distance units:
@@ -2393,7 +2398,7 @@ Partial Module mdlMiscFunctions
                                                 NewRow(4) = CSng((LastFC * Faktor_FC_H * 100) / (LastDistDriven * DistKm_H))
                                             Case 1
                                                 If MainOptions.UnitMileage = 0 Then
-                                                    DistKm_H = FactorMilesKm 'mi
+                                                    DistKm_H = CSng(1.0 / FactorMilesKm) 'mi
                                                 Else
                                                     DistKm_H = 1 'km
                                                 End If
@@ -2401,7 +2406,7 @@ Partial Module mdlMiscFunctions
                                                 NewRow(4) = CSng((LastFC * Faktor_FC_H * 100) / (LastDistDriven * DistKm_H))
                                             Case 2
                                                 If MainOptions.UnitMileage = 0 Then
-                                                    DistKm_H = FactorMilesKm 'mi
+                                                    DistKm_H = CSng(1.0 / FactorMilesKm) 'mi
                                                 Else
                                                     DistKm_H = 1 'km
                                                 End If
@@ -2409,7 +2414,7 @@ Partial Module mdlMiscFunctions
                                                 NewRow(4) = CSng((LastFC * Faktor_FC_H * 100) / (LastDistDriven * DistKm_H))
                                             Case 3
                                                 If MainOptions.UnitMileage = 0 Then
-                                                    DistKm_H = FactorMilesKm 'mi
+                                                    DistKm_H = CSng(1.0 / FactorMilesKm) 'mi
                                                 Else
                                                     DistKm_H = 1 'km
                                                 End If
@@ -2419,7 +2424,7 @@ Partial Module mdlMiscFunctions
                                                 If MainOptions.UnitMileage = 0 Then
                                                     DistKm_H = 1 'km
                                                 Else
-                                                    DistKm_H = CSng(1.0 / FactorMilesKm) 'mi
+                                                    DistKm_H = FactorMilesKm 'mi
                                                 End If
                                                 Faktor_FC_H = CSng(1.0 / Factor_FuelAmount("l"))
                                                 ' Cases 4 to 7 give distance per fuel unit, the
@@ -2428,7 +2433,7 @@ Partial Module mdlMiscFunctions
                                                 NewRow(4) = CSng((LastDistDriven * DistKm_H) / (LastFC * Faktor_FC_H))
                                             Case 5
                                                 If MainOptions.UnitMileage = 0 Then
-                                                    DistKm_H = FactorMilesKm 'mi
+                                                    DistKm_H = CSng(1.0 / FactorMilesKm) 'mi
                                                 Else
                                                     DistKm_H = 1 'km
                                                 End If
@@ -2436,7 +2441,7 @@ Partial Module mdlMiscFunctions
                                                 NewRow(4) = CSng((LastDistDriven * DistKm_H) / (LastFC * Faktor_FC_H))
                                             Case 6
                                                 If MainOptions.UnitMileage = 0 Then
-                                                    DistKm_H = FactorMilesKm 'mi
+                                                    DistKm_H = CSng(1.0 / FactorMilesKm) 'mi
                                                 Else
                                                     DistKm_H = 1 'km
                                                 End If
@@ -2444,7 +2449,7 @@ Partial Module mdlMiscFunctions
                                                 NewRow(4) = CSng((LastDistDriven * DistKm_H) / (LastFC * Faktor_FC_H))
                                             Case 7
                                                 If MainOptions.UnitMileage = 0 Then
-                                                    DistKm_H = FactorMilesKm 'mi
+                                                    DistKm_H = CSng(1.0 / FactorMilesKm) 'mi
                                                 Else
                                                     DistKm_H = 1 'km
                                                 End If

@@ -97,6 +97,14 @@ Public Class EvaluationTests
             Assert.Equal(3, Rows.Count)
             Assert.Equal({0.0F, 6.0F, 7.5F}, Rows.Select(Function(r) CSng(r(4))))
             Assert.Equal(1.5F, CSng(Rows(1)(5)) / CSng(Rows(1)(2)), 3)
+
+            ' Shown in miles, the km fills give 10800 km = 6711 mi and still 6.0 and 7.5 l/100km.
+            MainOptions.UnitMileage = 1
+            OpenEvaluation(Watcher, Main.btnFuelConsumption, Sub(f) Rows = Consumption(f).Rows.Cast(Of DataRow).Select(Function(r) r.ItemArray).ToList())
+            MainOptions.UnitMileage = 0
+            Assert.Equal(6711, CInt(Rows(1)(1)))
+            Assert.Equal(6.0, CSng(Rows(1)(4)), 1)
+            Assert.Equal(7.5, CSng(Rows(2)(4)), 1)
             Main.Close()
         End Using
     End Sub
