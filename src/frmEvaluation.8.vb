@@ -4,8 +4,7 @@ Partial Public Class frmEvaluation
     ''' <summary> Procedure for drawing Evaluation Chart
     ''' </summary>
     Private Sub DrawChart_Comparison()
-        ' This is the x position of both vertical axes in chart units. The second call to
-        ' Zeichne_YSkalaDiagramm passes the same 12 as a literal.
+        ' This is the x position of both vertical axes in chart units.
         Const LeftSpace As Integer = 12
         Dim MaxZeit As Single ' maximale Gesamtkosten
         Dim MaxKraftstoffverbrauch As Single ' maximaler Wert der Verbrauchsachse
@@ -291,7 +290,7 @@ NextGesamtkosten:
 
                     ' The cost axis runs from y 93 up to y 58, the same 35 units, so the same
                     ' height formula applies with the new SkalaMax.
-                    Zeichne_YSkalaDiagramm(G, SkalaMax, MaxZeit, 93, 58, 12, Pen, Schriftart, BrushText, 1)
+                    Zeichne_YSkalaDiagramm(G, SkalaMax, MaxZeit, 93, 58, LeftSpace, Pen, Schriftart, BrushText, 1)
 
                     ' Säulen zeichnen
                     CoordX = LeftSpace + Breite
