@@ -10,7 +10,7 @@ Partial Public Class frmEvaluation
         Dim MaxKraftstoffverbrauch As Single ' maximaler Wert der Verbrauchsachse
         Dim Schriftart, SchriftartF, SchriftartB As Font
         Dim G As Graphics ' Grafik
-        Dim xx, yy, zz, aaa As Integer
+        Dim xx, yy, zz, VehicleCount As Integer
         Dim Breite As Single = 0 ' Breite Fahrzeugsäule
         Dim SkalaMax As Single = 0
         Dim Pen As Pen ' Stift zum Zeichnen
@@ -24,11 +24,11 @@ Partial Public Class frmEvaluation
         Dim Kraftstoff As Single = 0
         Dim RechteckX As Single = 0
         Dim Tiefe3D As Single
-        Dim CoordX, Yisssmall, CoordY As Single
+        Dim CoordX, SegmentBaseY, CoordY As Single
 
         MaxKraftstoffverbrauch = 0
         MaxZeit = 0
-        aaa = 0
+        VehicleCount = 0
         Zahl = 0
         IstKleiner = False
         ColorTable = New DataTable
@@ -119,29 +119,29 @@ Partial Public Class frmEvaluation
                 If TableCompVeh.Rows.Count > 0 Then
                     For xx = 0 To TableCompVeh.Rows.Count - 1
                         If TableCompVeh.Rows(xx).Item(0) = True Then
-                            aaa += 1
+                            VehicleCount += 1
                         End If
                     Next
                 End If
 
-                If aaa > 0 Then ' es gibt min. 1 Fahrzeug im Diagramm                   
+                If VehicleCount > 0 Then ' es gibt min. 1 Fahrzeug im Diagramm                   
                     If MainOptions.Check_DivideCosts_Comparison = True Then
-                        If aaa <= 3 Then
+                        If VehicleCount <= 3 Then
                             ' Each vehicle takes a column plus a gap of the same width, and one
                             ' more gap leads off, hence 2n + 1 widths. In split mode there are 100
                             ' - 12 = 88 units, so 5 vehicles give 88 / 11 = 8. Up to three
                             ' vehicles are sized as if there were three: 88 / 7 ≈ 12.57.
                             Breite = (100 - LeftSpace) / (3 * 2 + 1)
                         Else
-                            Breite = (100 - LeftSpace) / (2 * aaa + 1)
+                            Breite = (100 - LeftSpace) / (2 * VehicleCount + 1)
                         End If
                     Else
-                        If aaa <= 3 Then
+                        If VehicleCount <= 3 Then
                             ' This equals (145 - 12) / 7, the three-vehicle width of the
                             ' full-length axis.
                             Breite = 19
                         Else
-                            Breite = (145 - LeftSpace) / (2 * aaa + 1)
+                            Breite = (145 - LeftSpace) / (2 * VehicleCount + 1)
                         End If
                     End If
                     ' Breite des Begrenzungsrechteckes für Summeneffekt festlegen
@@ -319,16 +319,16 @@ NextGesamtkosten2:
                                     If Kraftstoff > 0 Then
                                         If MainOptions.Check_DivideCosts_Comparison = True Then
                                             If MainOptions.Check_3D_Comparison = False Then
-                                                Yisssmall = 93
+                                                SegmentBaseY = 93
                                             Else
-                                                Yisssmall = 92
+                                                SegmentBaseY = 92
                                             End If
 
                                             ' Cost segments are stacked: each one starts where the
                                             ' previous one ended. With SkalaMax 1000, costs of 300
                                             ' and 200 fill y 93 to 82.5 and then 82.5 to 75.5.
                                             For yy = 0 To UBound(VehCompData(xx).Costs)
-                                                CoordY = Yisssmall - (VehCompData(xx).Costs(yy) / SkalaMax * 35)
+                                                CoordY = SegmentBaseY - (VehCompData(xx).Costs(yy) / SkalaMax * 35)
 
                                                 ' The colour is chosen by the position of the
                                                 ' category name in ColorTable, so one category has
@@ -360,7 +360,7 @@ FarbeGefunden:
                                                 End If
                                                 ' The top of this segment becomes the base of the
                                                 ' next one.
-                                                Yisssmall = CoordY
+                                                SegmentBaseY = CoordY
                                             Next
                                         Else
                                             ' Without the split, the cost bar uses the same colour

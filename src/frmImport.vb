@@ -366,7 +366,7 @@ Public Class frmImport
 
         'Variablendeklarationen
         Dim sCFile As String = ""
-        Dim CountX, MountX As Integer
+        Dim CountX, DirCallCount As Integer
         ' No separator is added, so HomePfad must end with one. For example, NewVehID 7 gives
         ' HomePfad & "Costs\7_exp.csv".
         Dim ImportFile As String = HomePfad & "Costs\" & NewVehID & "_exp.csv"
@@ -480,11 +480,12 @@ Public Class frmImport
             End If
         Else
             'Einlesen und Einfügen WENN vorhanden der alten Kostendaten
-            MountX = 0
+            DirCallCount = 0
             ' Dir with a pattern starts the search and Dir() without arguments continues it, so
-            ' MountX tells the first call apart. An empty result means no further matching file.
+            ' DirCallCount tells the first call apart. An empty result means no further matching
+            ' file.
             Do
-                If MountX = 0 Then
+                If DirCallCount = 0 Then
                     sCFile = Dir(ImportPath & "\Costs\" & ImpVehID & "_Kosten*.km")
                 Else
                     sCFile = Dir()
@@ -683,7 +684,7 @@ Public Class frmImport
                 End If
 
                 'Increase Counter
-                MountX = MountX + 1
+                DirCallCount = DirCallCount + 1
 
             Loop
         End If

@@ -15,7 +15,7 @@ Module mdlPrintFunctions
         Dim MaxY As Single = 0
         Dim ColWidth As Single = 0
         Dim TextPosX As Single = 0
-        Dim Eagle As Boolean = False
+        Dim FoundFirstValue As Boolean = False
         Dim BestFuelCost As Single = 0
         Dim BestFuelCostIndex As Integer = 0
         Dim WorstFuelCost As Single = 0
@@ -97,10 +97,10 @@ Module mdlPrintFunctions
                         AvgFuelCostSum += Table_Consumption.Rows(i).Item(4) : AvgFuelCount += 1
                         ' The first positive row seeds both best and worst. Rows of zero or below
                         ' are never candidates.
-                        If Not Eagle Then
+                        If Not FoundFirstValue Then
                             BestFuelCost = Table_Consumption.Rows(i).Item(4) : BestFuelCostIndex = i
                             WorstFuelCost = Table_Consumption.Rows(i).Item(4) : WorstFuelCostIndex = i
-                            Eagle = True
+                            FoundFirstValue = True
                         Else
                             ' For unit indices up to 3 the smallest consumption is best. Above 3
                             ' the comparison is reversed and the largest is best. The average is
@@ -218,7 +218,7 @@ Module mdlPrintFunctions
                 AvgFuelCostSum = 0
                 AvgFuelCount = 0
                 AvgFuelCost = 0
-                Eagle = False
+                FoundFirstValue = False
                 ' pen_invisible draws the connecting lines and marker outlines in the cost-line
                 ' colour.
                 brush_column.Color = MainOptions.Color_Line_FuelCost
@@ -240,9 +240,9 @@ Module mdlPrintFunctions
                             ' The index moves only on a strictly larger value, so among equal
                             ' maxima the first row is highlighted.
                             If MaxY < Table_Consumption.Rows(i).Item(5) / Table_Consumption.Rows(i).Item(2) Then MaxY = Table_Consumption.Rows(i).Item(5) / Table_Consumption.Rows(i).Item(2) : MaxFuelCostIndex = i
-                            If Not Eagle Then
+                            If Not FoundFirstValue Then
                                 MinFuelCost = Table_Consumption.Rows(i).Item(5) / Table_Consumption.Rows(i).Item(2) : MinFuelCostIndex = i
-                                Eagle = True
+                                FoundFirstValue = True
                             Else
                                 If Table_Consumption.Rows(i).Item(5) / Table_Consumption.Rows(i).Item(2) < MinFuelCost Then MinFuelCost = Table_Consumption.Rows(i).Item(5) / Table_Consumption.Rows(i).Item(2) : MinFuelCostIndex = i
                             End If
