@@ -154,8 +154,6 @@ Partial Public Class frmEvaluation
         Dim HeadOfPageOutRec As Rectangle
         Dim OutputRec, OutputRecRotated, OutputRecPrint As Rectangle
         Dim TextPositionX, TextPositionY As SizeF
-        Dim TextL4 As String = Me.Text
-        Dim TextGraph As String = Me.ChartType
 
         PaperHeight = prdEvaluation.DefaultPageSettings.PaperSize.Height
         ' PaperSize always reports portrait dimensions, so width and height are swapped here
@@ -183,9 +181,8 @@ Partial Public Class frmEvaluation
         'draw head of page
         e.Graphics.FillRectangle(Brush_Background, HeadOfPageOutRec)
         e.Graphics.DrawRectangle(Pen, HeadOfPageOutRec)
-        ' The text is centred in the header using the measured size of Me.Text, which is the same
-        ' string as TextL4.
-        e.Graphics.DrawString(TextL4, Font_Def, Brush_Write, Left + (PaperWidth - Left - Right - e.Graphics.MeasureString(Me.Text, Font_Def).Width) / 2, Top + (HeadOfPageOutRec.Height - e.Graphics.MeasureString(Me.Text, Font_Def).Height) / 2)
+        ' The text is centred in the header using its measured size.
+        e.Graphics.DrawString(Me.Text, Font_Def, Brush_Write, Left + (PaperWidth - Left - Right - e.Graphics.MeasureString(Me.Text, Font_Def).Width) / 2, Top + (HeadOfPageOutRec.Height - e.Graphics.MeasureString(Me.Text, Font_Def).Height) / 2)
 
         ' The rotation applies to everything drawn after it on this page, so the header has to be
         ' drawn before this line.
@@ -193,7 +190,7 @@ Partial Public Class frmEvaluation
         e.Graphics.DrawRectangle(Pen, OutputRecPrint)
 
         'Print Chart
-        Select Case TextGraph
+        Select Case Me.ChartType
             Case "FuelConsumption"
                 PrintChart_FuelConsumption(e.Graphics, OutputRecPrint, TableConsumption)
             Case "CostOverview"
