@@ -170,13 +170,13 @@ Public Class frmImport
                         ' an unused line and the number of the cost file. A line "#" ends the
                         ' list.
                         Dim NewFile As System.IO.FileStream = New System.IO.FileStream(fbdImport.SelectedPath & "\Preferences\Fahrzeuge.km", System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                        Dim objReader As New System.IO.StreamReader(NewFile)
+                        Using objReader As New System.IO.StreamReader(NewFile)
 
                         Do
                             sFile = objReader.ReadLine
 
                             ' A list starting with "#" imports no vehicle and shows no message.
-                            If sFile = "#" Then
+                            If sFile = "#" OrElse sFile Is Nothing Then
                                 Exit Do
                             Else
                                 'Neuannahme eines Fz insert
@@ -233,6 +233,7 @@ Public Class frmImport
                             End If
                         Loop
                         objReader.Close()
+                        End Using
 
                         ' No message when no vehicle was read.
                         If IsNothing(ImpVeh) = False Then
@@ -365,7 +366,7 @@ Public Class frmImport
 
         'Variablendeklarationen
         Dim sCFile As String = ""
-        Dim CountX, MountX As Integer
+        Dim CountX, DirCallCount As Integer
         ' No separator is added, so HomePfad must end with one. For example, NewVehID 7 gives
         ' HomePfad & "Costs\7_exp.csv".
         Dim ImportFile As String = HomePfad & "Costs\" & NewVehID & "_exp.csv"
@@ -479,11 +480,12 @@ Public Class frmImport
             End If
         Else
             'Einlesen und Einfügen WENN vorhanden der alten Kostendaten
-            MountX = 0
+            DirCallCount = 0
             ' Dir with a pattern starts the search and Dir() without arguments continues it, so
-            ' MountX tells the first call apart. An empty result means no further matching file.
+            ' DirCallCount tells the first call apart. An empty result means no further matching
+            ' file.
             Do
-                If MountX = 0 Then
+                If DirCallCount = 0 Then
                     sCFile = Dir(ImportPath & "\Costs\" & ImpVehID & "_Kosten*.km")
                 Else
                     sCFile = Dir()
@@ -494,7 +496,7 @@ Public Class frmImport
                 Else
                     Try
                         Dim NewFile As System.IO.FileStream = New System.IO.FileStream(ImportPath & "\Costs\" & sCFile, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                        Dim objReader As New System.IO.StreamReader(NewFile)
+                        Using objReader As New System.IO.StreamReader(NewFile)
 
                         ' A fresh table per file with the same ten columns as TableExpImp, so rows
                         ' copy column by column.
@@ -593,7 +595,7 @@ Public Class frmImport
                                     sFuel = objReader.ReadLine
                                     ' Further note lines are joined with "<br/>", e.g. "Oil" and
                                     ' "Filter" give "Oil<br/>Filter".
-                                    Do While sFuel <> "#"
+                                    Do While sFuel <> "#" AndAlso sFuel IsNot Nothing
                                         curRow(7) = curRow(7) & "<br/>" & sFuel
                                         sFuel = objReader.ReadLine
                                     Loop
@@ -615,6 +617,7 @@ Public Class frmImport
                         Loop
 
                         objReader.Close()
+                        End Using
 
                         'Temporäre Datentabelle der alten Kosten in vorhandene Kostendaten einfügen
                         If OldFile.Rows.Count > 0 And TableExpImp.Rows.Count > 0 Then
@@ -681,7 +684,7 @@ Public Class frmImport
                 End If
 
                 'Increase Counter
-                MountX = MountX + 1
+                DirCallCount = DirCallCount + 1
 
             Loop
         End If

@@ -4,14 +4,13 @@ Partial Public Class frmEvaluation
     ''' <summary> Procedure for drawing Evaluation Chart
     ''' </summary>
     Private Sub DrawChart_Comparison()
-        ' This is the x position of both vertical axes in chart units. The second call to
-        ' Zeichne_YSkalaDiagramm passes the same 12 as a literal.
+        ' This is the x position of both vertical axes in chart units.
         Const LeftSpace As Integer = 12
         Dim MaxZeit As Single ' maximale Gesamtkosten
         Dim MaxKraftstoffverbrauch As Single ' maximaler Wert der Verbrauchsachse
         Dim Schriftart, SchriftartF, SchriftartB As Font
         Dim G As Graphics ' Grafik
-        Dim xx, yy, zz, aaa As Integer
+        Dim xx, yy, zz, VehicleCount As Integer
         Dim Breite As Single = 0 ' Breite Fahrzeugsäule
         Dim SkalaMax As Single = 0
         Dim Pen As Pen ' Stift zum Zeichnen
@@ -25,11 +24,11 @@ Partial Public Class frmEvaluation
         Dim Kraftstoff As Single = 0
         Dim RechteckX As Single = 0
         Dim Tiefe3D As Single
-        Dim CoordX, Yisssmall, CoordY As Single
+        Dim CoordX, SegmentBaseY, CoordY As Single
 
         MaxKraftstoffverbrauch = 0
         MaxZeit = 0
-        aaa = 0
+        VehicleCount = 0
         Zahl = 0
         IstKleiner = False
         ColorTable = New DataTable
@@ -120,29 +119,29 @@ Partial Public Class frmEvaluation
                 If TableCompVeh.Rows.Count > 0 Then
                     For xx = 0 To TableCompVeh.Rows.Count - 1
                         If TableCompVeh.Rows(xx).Item(0) = True Then
-                            aaa += 1
+                            VehicleCount += 1
                         End If
                     Next
                 End If
 
-                If aaa > 0 Then ' es gibt min. 1 Fahrzeug im Diagramm                   
+                If VehicleCount > 0 Then ' es gibt min. 1 Fahrzeug im Diagramm                   
                     If MainOptions.Check_DivideCosts_Comparison = True Then
-                        If aaa <= 3 Then
+                        If VehicleCount <= 3 Then
                             ' Each vehicle takes a column plus a gap of the same width, and one
                             ' more gap leads off, hence 2n + 1 widths. In split mode there are 100
                             ' - 12 = 88 units, so 5 vehicles give 88 / 11 = 8. Up to three
                             ' vehicles are sized as if there were three: 88 / 7 ≈ 12.57.
                             Breite = (100 - LeftSpace) / (3 * 2 + 1)
                         Else
-                            Breite = (100 - LeftSpace) / (2 * aaa + 1)
+                            Breite = (100 - LeftSpace) / (2 * VehicleCount + 1)
                         End If
                     Else
-                        If aaa <= 3 Then
+                        If VehicleCount <= 3 Then
                             ' This equals (145 - 12) / 7, the three-vehicle width of the
                             ' full-length axis.
                             Breite = 19
                         Else
-                            Breite = (145 - LeftSpace) / (2 * aaa + 1)
+                            Breite = (145 - LeftSpace) / (2 * VehicleCount + 1)
                         End If
                     End If
                     ' Breite des Begrenzungsrechteckes für Summeneffekt festlegen
@@ -291,7 +290,7 @@ NextGesamtkosten:
 
                     ' The cost axis runs from y 93 up to y 58, the same 35 units, so the same
                     ' height formula applies with the new SkalaMax.
-                    Zeichne_YSkalaDiagramm(G, SkalaMax, MaxZeit, 93, 58, 12, Pen, Schriftart, BrushText, 1)
+                    Zeichne_YSkalaDiagramm(G, SkalaMax, MaxZeit, 93, 58, LeftSpace, Pen, Schriftart, BrushText, 1)
 
                     ' Säulen zeichnen
                     CoordX = LeftSpace + Breite
@@ -320,16 +319,16 @@ NextGesamtkosten2:
                                     If Kraftstoff > 0 Then
                                         If MainOptions.Check_DivideCosts_Comparison = True Then
                                             If MainOptions.Check_3D_Comparison = False Then
-                                                Yisssmall = 93
+                                                SegmentBaseY = 93
                                             Else
-                                                Yisssmall = 92
+                                                SegmentBaseY = 92
                                             End If
 
                                             ' Cost segments are stacked: each one starts where the
                                             ' previous one ended. With SkalaMax 1000, costs of 300
                                             ' and 200 fill y 93 to 82.5 and then 82.5 to 75.5.
                                             For yy = 0 To UBound(VehCompData(xx).Costs)
-                                                CoordY = Yisssmall - (VehCompData(xx).Costs(yy) / SkalaMax * 35)
+                                                CoordY = SegmentBaseY - (VehCompData(xx).Costs(yy) / SkalaMax * 35)
 
                                                 ' The colour is chosen by the position of the
                                                 ' category name in ColorTable, so one category has
@@ -343,7 +342,7 @@ NextGesamtkosten2:
                                                                 If zz <= UBound(MainOptions.Color_Column_Overview) Then
                                                                     BrushFill.Color = MainOptions.Color_Column_Overview(zz)
                                                                 Else
-                                                                    BrushFill.Color = MainOptions.Color_Column_Overview(zz Mod UBound(MainOptions.Color_Column_Overview))
+                                                                    BrushFill.Color = MainOptions.Color_Column_Overview(zz Mod MainOptions.Color_Column_Overview.Length)
                                                                 End If
                                                                 GoTo FarbeGefunden
                                                             End If
@@ -361,7 +360,7 @@ FarbeGefunden:
                                                 End If
                                                 ' The top of this segment becomes the base of the
                                                 ' next one.
-                                                Yisssmall = CoordY
+                                                SegmentBaseY = CoordY
                                             Next
                                         Else
                                             ' Without the split, the cost bar uses the same colour
@@ -441,11 +440,11 @@ FarbeGefunden:
                                         Zahl += 1
                                     End If
                                     ' Legend rows are 6 units apart, starting at y 48. After seven
-                                    ' rows y reaches 90, the ellipsis line is written there, and
-                                    ' the legend stops.
+                                    ' rows y reaches 90; if rows are left, the ellipsis line is
+                                    ' written there, and the legend stops.
                                     CoordY = CoordY + 2 * 3
                                     CoordX = 108
-                                    If CoordY >= 90 Then
+                                    If CoordY >= 90 And xx < ColorTable.Rows.Count - 1 Then
                                         ' zu viele Zeilen
                                         Select Case MainOptions.Language
                                             Case "Deutsch"
@@ -465,6 +464,14 @@ FarbeGefunden:
                 End If
             End If
         End If
+
+        G.Dispose()
+        Pen.Dispose()
+        BrushFill.Dispose()
+        BrushText.Dispose()
+        Schriftart.Dispose()
+        SchriftartF.Dispose()
+        SchriftartB.Dispose()
 
     End Sub
 

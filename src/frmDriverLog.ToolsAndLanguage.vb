@@ -63,6 +63,7 @@ Partial Public Class frmDriverLog
         Write_DriverLog(MainOptions.DefVehID)
         frmOpt.tabOptions.SelectedTab = frmOpt.tabOptions.TabPages("tabDriverLog")
         frmOpt.ShowDialog()
+        frmOpt.Dispose()
         ' Remember the name of the column headers to recover them after reload of the car data:
         ColCaption(0) = TableDriverLog.Columns(8).Caption()
         ColCaption(1) = TableDriverLog.Columns(9).Caption()
@@ -126,6 +127,11 @@ Partial Public Class frmDriverLog
         Dim SaveText As String = Erm_FzgName(MainOptions.DefVehID)
         ' This gives ten tooltips, indexes 0 to 9, one per button below. A new set is made on
         ' every call, and btnOptions_Click calls this again after the options dialog.
+        If ttpButtons IsNot Nothing Then
+            For Each ttp As ToolTip In ttpButtons
+                If ttp IsNot Nothing Then ttp.Dispose()
+            Next
+        End If
         ReDim ttpButtons(9)
         For I As Integer = 0 To UBound(ttpButtons)
             ttpButtons(I) = New ToolTip
