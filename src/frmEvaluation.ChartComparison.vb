@@ -339,11 +339,7 @@ NextGesamtkosten2:
                                                     If ColorTable.Rows.Count > 0 Then
                                                         For zz = 0 To ColorTable.Rows.Count - 1
                                                             If VehCompData(xx).CategName(yy) = ColorTable.Rows(zz).Item(1) Then
-                                                                If zz <= UBound(MainOptions.Color_Column_Overview) Then
-                                                                    BrushFill.Color = MainOptions.Color_Column_Overview(zz)
-                                                                Else
-                                                                    BrushFill.Color = MainOptions.Color_Column_Overview(zz Mod MainOptions.Color_Column_Overview.Length)
-                                                                End If
+                                                                BrushFill.Color = MainOptions.Color_Column_Overview(zz Mod MainOptions.Color_Column_Overview.Length)
                                                                 GoTo FarbeGefunden
                                                             End If
                                                         Next

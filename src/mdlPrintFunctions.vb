@@ -1253,11 +1253,7 @@ Module mdlPrintFunctions
                                                         ' and in the colour table.
                                                         For Counter = 0 To CompTableColor.Rows.Count - 1
                                                             If VehCompData(i).CategName(j) = CompTableColor.Rows(Counter).Item(1) Then
-                                                                If Counter <= UBound(MainOptions.Color_Column_Overview) Then
-                                                                    brush_column.Color = MainOptions.Color_Column_Overview(Counter)
-                                                                Else
-                                                                    brush_column.Color = MainOptions.Color_Column_Overview(Counter Mod MainOptions.Color_Column_Overview.Length)
-                                                                End If
+                                                                brush_column.Color = MainOptions.Color_Column_Overview(Counter Mod MainOptions.Color_Column_Overview.Length)
                                                                 Exit For
                                                             End If
                                                         Next
