@@ -592,7 +592,7 @@ Module mdlPrintFunctions
                                         If IsNumeric(Hex(BrushColor(j))) Then
                                             FillColor = FillColor & Format(Hex(BrushColor(j)), "00")
                                         Else
-                                            FillColor = FillColor & Hex(BrushColor(j))
+                                            FillColor = FillColor & Hex(BrushColor(j)).PadLeft(2, "0"c)
                                         End If
                                     Next
                                     Dim Brush_halfEllipse As New Drawing.SolidBrush(ColorTranslator.FromHtml(FillColor))
@@ -1410,7 +1410,7 @@ Module mdlPrintFunctions
             If IsNumeric(Hex(BrushColor(j))) Then
                 FillColor = FillColor & Format(Hex(BrushColor(j)), "00")
             Else
-                FillColor = FillColor & Hex(BrushColor(j))
+                FillColor = FillColor & Hex(BrushColor(j)).PadLeft(2, "0"c)
             End If
         Next
         Dim Brush3D_Left As New Drawing.SolidBrush(ColorTranslator.FromHtml(FillColor))
@@ -1434,7 +1434,7 @@ Module mdlPrintFunctions
             If IsNumeric(Hex(BrushColor(j))) Then
                 FillColor = FillColor & Format(Hex(BrushColor(j)), "00")
             Else
-                FillColor = FillColor & Hex(BrushColor(j))
+                FillColor = FillColor & Hex(BrushColor(j)).PadLeft(2, "0"c)
             End If
         Next
         Dim Brush3D_Left_T As New Drawing.SolidBrush(ColorTranslator.FromHtml(FillColor))

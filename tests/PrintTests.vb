@@ -139,6 +139,15 @@ Public Class PrintTests
         Using Page As New Drawing.Bitmap(800, 420), Graphic As Drawing.Graphics = Drawing.Graphics.FromImage(Page)
             PrintChart_Overview(Graphic, New Drawing.Rectangle(0, 0, 800, 410), True, True, Sums)
         End Using
+        ' Dark grey 16: the 3D column's faces darken it to 14 and the 3D pie's rim to 12, single hex digits.
+        MainOptions.Color_Column_Overview(0) = Drawing.Color.FromArgb(16, 16, 16)
+        For Each Column_Face In {New With {.Column = True, .Grey = 14}, New With {.Column = False, .Grey = 12}}
+            Using Page As New Drawing.Bitmap(800, 420), Graphic As Drawing.Graphics = Drawing.Graphics.FromImage(Page)
+                PrintChart_Overview(Graphic, New Drawing.Rectangle(0, 0, 800, 410), Column_Face.Column, True, Sums)
+                Dim Face As Drawing.Color = Drawing.Color.FromArgb(Column_Face.Grey, Column_Face.Grey, Column_Face.Grey)
+                Assert.True(Enumerable.Range(0, 800 * 420).Any(Function(i) Page.GetPixel(i Mod 800, i \ 800).ToArgb() = Face.ToArgb()), "no face in " & Face.ToString())
+            End Using
+        Next
     End Sub
 
     <Fact>
