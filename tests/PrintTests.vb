@@ -136,9 +136,6 @@ Public Class PrintTests
         Sums.Columns.Add("Total", GetType(Single))
         Sums.Columns.Add("Currency")
         Sums.Rows.Add("Fuel", 143.5!, "EUR")
-        Using Page As New Drawing.Bitmap(800, 420), Graphic As Drawing.Graphics = Drawing.Graphics.FromImage(Page)
-            PrintChart_Overview(Graphic, New Drawing.Rectangle(0, 0, 800, 410), True, True, Sums)
-        End Using
         ' Dark grey 16: the 3D column's faces darken it to 14 and the 3D pie's rim to 12, single hex digits.
         MainOptions.Color_Column_Overview(0) = Drawing.Color.FromArgb(16, 16, 16)
         For Each Column_Face In {New With {.Column = True, .Grey = 14}, New With {.Column = False, .Grey = 12}}
